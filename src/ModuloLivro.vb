@@ -1942,16 +1942,16 @@ ExisteTrig:
 
     Public Sub ConfigurarConexaoLivro_Server_semUso(ByVal nIdEmpresa As Integer)
         Dim strNum As String = Convert.ToString(nIdEmpresa)
-        strConexaoLivro = strConexaoEmbeddedOrServer + strEnderecoServer + "\" + strNum + "livro.FDB"
+        strConexaoLivro = strConexaoEmbeddedOrServer + strEnderecoServer + "/" + strNum + "livro.fdb"
     End Sub
 
     Public Sub ConfigurarConexaoLivro_Embedded(ByVal intIdEmpresaX As Integer)
         Dim strNum As String = Convert.ToString(intIdEmpresaX)
-        strConexaoLivro = strConexao_Embedded + Application.StartupPath + "\DadosFB\" + strNum + "livro.fdb"
+        strConexaoLivro = strConexao_Embedded + Application.StartupPath + "/DadosFB/" + strNum + "livro.fdb"
     End Sub
     Public Sub ConfigurarConexaoLivro_NotEmbedded(ByVal intIdEmpresaX As Integer)
         Dim strNum As String = Convert.ToString(intIdEmpresaX)
-        strConexaoLivro = strConexao_NotEmbedded + strEnderecoServer + "\" + strNum + "livro.fdb"
+        strConexaoLivro = strConexao_NotEmbedded + strEnderecoServer + "/" + strNum + "livro.fdb"
     End Sub
 
     Public Sub Preencher_dSetSacadoEmitente()

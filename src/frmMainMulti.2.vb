@@ -622,7 +622,7 @@ Partial Public Class frmMainMulti
         Dim anoResto4 As Integer
 
         ' The file name comes from the company id, so the id must be set before this runs.
-        Dim strNomeLivro As String = intIdEmpresa & "LIVRO.FDB"
+        Dim strNomeLivro As String = intIdEmpresa & "livro.fdb"
         Dim strPathBaseDados As String = Application.StartupPath & "\DadosFB"
 
         'Se não existir diretório de banco de dados -  não cria
@@ -636,7 +636,7 @@ Partial Public Class frmMainMulti
         End If
 
         'Caminho para o Livro Modelo (com tabelas mês)
-        Dim pathBDModelo As String = System.IO.Path.Combine(strPathBaseDados, "LIVROMODELO.FDB")
+        Dim pathBDModelo As String = System.IO.Path.Combine(strPathBaseDados, "livromodelo.fdb")
         Dim strLocalIdEmpresa As String = System.IO.Path.Combine(strPathBaseDados, strNomeLivro)
 
         ' If a book file with this id already exists, it is reused rather than overwritten by the

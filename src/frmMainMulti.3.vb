@@ -49,7 +49,7 @@ Partial Public Class frmMainMulti
         Dim diretorioSaida As String
         Dim strCaminhoArquivoModelo_INI As String
         Dim strConection_Destino_INI As String
-        strCaminhoArquivoModelo_INI = Path.Combine(strDiretorio, "livroModelo.FDB")
+        strCaminhoArquivoModelo_INI = Path.Combine(strDiretorio, "livromodelo.fdb")
         strCaminhoArquivo_INI = Path.Combine(strDiretorio, strArquivo_INI)
         ' An existing book for this company is never overwritten. The model is copied only when
         ' the company file is missing.

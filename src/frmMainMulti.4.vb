@@ -8,12 +8,6 @@ Partial Public Class frmMainMulti
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Called with CmdShow 9 (SW_RESTORE), which shows and activates the window and restores it to
-    ''' its normal size and position if it was minimized or maximized.
-    ''' </summary>
-    Private Declare Function ShowWindow Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal CmdShow As Integer) As Boolean
-
-    ''' <summary>
     ''' The chosen folder must hold main.accdb and at least one file ending in livro.accdb. Then
     ''' DadosFB is moved to DadosFB_old and every top-level file of the backup is copied into
     ''' DadosFB.
@@ -635,8 +629,6 @@ Partial Public Class frmMainMulti
         End If
 
 
-        ' Windows paths are case-insensitive, so this and "livroModelo.fdb" below name the same
-        ' file.
         nEmpresa = strPathFirebird & "\DadosFB\livromodelo.fdb"
         modeloFBEmp = New System.IO.FileInfo(nEmpresa)
         If Not (modeloFBEmp.Exists) Then
@@ -655,10 +647,10 @@ Partial Public Class frmMainMulti
         'se acessar e achar arquivos fdb-base de dados
         '*********************************************
 
-        strConexaoAux = strConexao_Embedded & Application.StartupPath & "\DadosFB\main.fdb"
+        strConexaoAux = strConexao_Embedded & Application.StartupPath & "/DadosFB/main.fdb"
         strConexaoMain = strConexaoAux
 
-        strConexaoAux = strConexao_Embedded & Application.StartupPath & "\DadosFB\livroModelo.fdb"
+        strConexaoAux = strConexao_Embedded & Application.StartupPath & "/DadosFB/livromodelo.fdb"
         strConexaoModelo = strConexaoAux
 
         Return True

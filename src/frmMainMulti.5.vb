@@ -210,10 +210,10 @@ passo:
             Return False
         End If
 
-        arqName = strConexaoEmbeddedOrServer & strEnderecoServer & "\main.fdb"
+        arqName = strConexaoEmbeddedOrServer & strEnderecoServer & "/main.fdb"
         strConexaoMain = arqName
 
-        arqName = strConexaoEmbeddedOrServer & strEnderecoServer & "\livroModelo.FBD"
+        arqName = strConexaoEmbeddedOrServer & strEnderecoServer & "/livromodelo.fdb"
         strConexaoModelo = arqName
         Return True
     End Function
@@ -230,7 +230,7 @@ passo:
         Try
             ' The connection is opened only as a test and is closed in Finally, even when the
             ' Catch returns False.
-            myConexao.ConnectionString = strConexao_NotEmbedded & strEnderecoServer & "\main.fdb"
+            myConexao.ConnectionString = strConexao_NotEmbedded & strEnderecoServer & "/main.fdb"
             myConexao.Open()
             MsgBox("Conectado ao Servidor e banco de dados!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Conexão OK...")
         Catch ex As Exception
@@ -240,11 +240,11 @@ passo:
             myConexao.Close()
         End Try
         arqName = strTemp & "\DadosFB\livromodelo.fdb"
-        strCnn = strConexao_NotEmbedded & strEnderecoServer & "\main.fdb"
+        strCnn = strConexao_NotEmbedded & strEnderecoServer & "/main.fdb"
         ' The connection strings change only after a successful open, so a failed test keeps the
         ' previous ones.
         strConexaoMain = strCnn
-        strCnn = strConexao_NotEmbedded & strEnderecoServer & "\livroModelo.FBD"
+        strCnn = strConexao_NotEmbedded & strEnderecoServer & "/livromodelo.fdb"
         strConexaoModelo = strCnn
         Return True
     End Function
