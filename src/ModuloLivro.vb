@@ -9,6 +9,9 @@ Module ModuloLivro
     Public versaoClient As Boolean = False
     Public cliquesPermitidos As Integer = 100
     Public strCliquesPermitidos As String
+    Public strCliqueAtualizarLC As String
+    Public strNumeroInstalacaoValrenia As String
+    Public nfi As System.Globalization.NumberFormatInfo = New System.Globalization.CultureInfo("pt-BR", False).NumberFormat
     Public novoClienteSemLivro As Boolean = False
     Public strNomeOwnerStandard As String = "LivroCaixaME - em Teste"
     Public strNomeEmpresaStandard As String = "LivroCaixaME - em Teste"
@@ -1759,7 +1762,7 @@ ExisteTrig:
     End Sub
 
     Public Sub UpdateSaldo_com_dSetSaldo()
-        myConexao.ConnectionString = strConexaoMain
+        myConexao.ConnectionString = strConexaoLivro
         Dim strCmd, strUpdate As String
 
         strUpdate = "UPDATE "

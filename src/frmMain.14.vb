@@ -251,61 +251,6 @@ Partial Public Class frmMain
 
 
     End Sub
-    Private Sub mnuAbrirMultiLivro_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbrirMultiLivro.SelectedIndexChanged
-        Dim Qtd As Integer
-        Dim caminhoLivro As String
-        Dim bAlterou As Boolean
-
-        mnuAbrirLivro.HideDropDown()
-
-        Qtd = mnuAbrirMultiLivro.Items.Count
-        ' Edits waiting in the income or expense sets are only checked when more than one book is
-        ' listed. If the user chooses to save, the previous book stays selected.
-        If Qtd > 1 Then
-            bAlterou = VerificarESeditada(dSetEntrada)
-            If Not bAlterou Then
-                bAlterou = VerificarESeditada(dSetSaida)
-            End If
-            If bAlterou Then
-                frmMsgSaveLivro.ShowDialog()
-                If saveMsg Then
-                    btnAtualizarLC.Enabled = True
-                    mnuAbrirMultiLivro.SelectedIndex = indexAnoMultiLivro
-                    Exit Sub
-                End If
-            End If
-        End If
-
-        indexAnoMultiLivro = mnuAbrirMultiLivro.SelectedIndex
-        caminhoLivro = Convert.ToString(mnuAbrirMultiLivro.SelectedItem)
-        ' The pattern allows only the ten-letter prefix followed by four digits, which is what
-        ' makes Substring(10, 4) in-range and the parse a four-digit year.
-        If caminhoLivro Like "LivroCaixa####" Then
-        Else
-            Exit Sub
-        End If
-
-        caminhoLivro = caminhoLivro.Substring(10, 4)
-
-        Try
-            intAnoLivro = Int32.Parse(caminhoLivro)
-        Catch exc As Exception
-            Exit Sub
-        End Try
-
-        strLivroVersao = "Saldo" & intAnoLivro
-        strEntradaSaidaVersao = "EntradaSaida" & intAnoLivro
-        strSaldoVersao = "Saldo" & intAnoLivro
-        strSaldoAnteriorVersao = "SaldoAnterior" & intAnoLivro
-
-        ' Switching books always opens on month 1 of the chosen year.
-        mesSelecionado = 1
-        anoSelecionado = intAnoLivro
-        Call MostrarMesGridLivro(mesSelecionado, anoSelecionado)
-
-        mnuLivro.HideDropDown()
-
-    End Sub
     Private Sub mnuAbrirMultiLivro_SelectedIndexChangedOLD(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim Qtd As Integer
         Dim caminhoLivro As String
@@ -405,9 +350,6 @@ Partial Public Class frmMain
 
     End Function
 
-    Private Sub mnuAbrirLivro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAbrirLivro.Click
-
-    End Sub
     Private Function AnoCurrentUltimoPenultimo() As Boolean
         Dim intAnoLivro As Integer, intAnoAtual As Integer, tamArrLivro As Integer
         Dim strAno As String
@@ -434,51 +376,7 @@ Partial Public Class frmMain
         End If
 
     End Function
-    Private Function PreencherDSetLivro() As Boolean
-        Dim strSQL As String = String.Empty
-        Dim myCmd As OleDbCommand
 
-        ' Clearing first keeps the freshly filled book at Tables(0), which every other routine
-        ' indexes.
-        If dSetLivro.Tables.Count > 0 Then
-            dSetLivro.Tables.Clear()
-        End If
-
-        Try
-            myConexao.Open()
-            strSQL = "SELECT * FROM "
-            ' The table name cannot be a parameter, so it is concatenated from strLivroVersao,
-            ' which is built only from a fixed prefix and a parsed integer year.
-            strSQL = strSQL & (strLivroVersao)
-            ' Ordering by Dia matters because the balance routines walk rows by index and treat
-            ' each row's balance as following from the row before it.
-            strSQL = strSQL & (" ORDER BY Dia")
-
-            myCmd = New OleDbCommand(strSQL, myConexao)
-            objAdaptador.SelectCommand = myCmd
-
-            objAdaptador.Fill(dSetLivro, "livro")
-        Catch ex As Exception
-            MsgBox("Banco de dados com problemas. Veja na Ajuda como recuperar sua base dados." _
-                    & ControlChars.CrLf & ex.Message, MsgBoxStyle.Critical, _
-                    "ERRO ao acessar banco de dados")
-            Return False
-        Finally
-            ' Runs on success and on failure alike, so the connection is never left open after a
-            ' fill attempt.
-            myConexao.Close()
-        End Try
-        Return True
-
-    End Function
-    Private Sub mnuSerialAtual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSerialAtual.Click
-        frmSerialAtual.Show()
-    End Sub
-
-    Private Sub txtHistoricoLivro_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHistoricoLivro.TextChanged
-        'sinaliza que foi modificado
-        HistoricoModificado = True
-    End Sub
     Private Sub UpdateHistoricoDoLivro(ByVal IdLivroHist As Long, ByVal IndexGridLivro As Integer)
         Dim myCmdUpdate As OleDbCommand
         Dim iRowsAltered, RowCount As Integer, iRow As Integer
@@ -525,24 +423,5 @@ Partial Public Class frmMain
         MsgBox("Livro Caixa atualizado!", MsgBoxStyle.Information, "Livro Caixa...")
 
     End Sub
-    Private Sub cmbHistoricoE_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) _
-                Handles cmbHistoricoE.SelectionChangeCommitted
-        ' Any change to a description or value makes the matching save button available.
-        btnSalvarE.Enabled = True
-    End Sub
 
-    Private Sub txtHistoricoEC_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
-                Handles txtHistoricoEC.TextChanged, txtValorE.TextChanged
-        btnSalvarE.Enabled = True
-    End Sub
-
-    Private Sub cmbHistoricos_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) _
-                Handles cmbHistoricoS.SelectionChangeCommitted
-        btnSalvarS.Enabled = True
-    End Sub
-
-    Private Sub txtHistoricosC_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
-                Handles txtHistoricoSC.TextChanged, txtValorS.TextChanged
-        btnSalvarS.Enabled = True
-    End Sub
 End Class

@@ -619,39 +619,6 @@ mudouSaida:
 
     End Sub
 
-    Private Sub UpdateMultiLivro()
-
-        arrLivroVersao.Clear()
-        arrLivroVersao = GetTablesLivro()
-        ' With no books, mnuAbrirLivro is disabled and the existing combo items are left as they
-        ' are.
-        If arrLivroVersao.Count <= 0 Then
-            mnuAbrirLivro.Enabled = False
-            Exit Sub
-        End If
-
-        mnuAbrirLivro.Enabled = True
-        If mnuAbrirMultiLivro.Items.Count > 0 Then
-            mnuAbrirMultiLivro.Items.Clear()
-        End If
-        Dim intCAnos As Integer = arrLivroVersao.Count
-        Dim strAno As String
-
-        For i As Integer = 0 To intCAnos - 1
-
-            strAno = arrLivroVersao(i).ToString()
-            ' Each entry is "LivroCaixa" followed by the four year characters starting at position
-            ' 5 of the table name.
-            strAno = "LivroCaixa" + strAno.Substring(5, 4)
-            mnuAbrirMultiLivro.Items.Add(strAno)
-
-        Next
-
-        ' Points at the last, latest book. With three books it is 2.
-        indexAnoMultiLivro = intCAnos - 1
-
-    End Sub
-
     Private Sub mnuIncluirAno_Click_OLD(sender As System.Object, e As System.EventArgs)
 
         Dim appPathCorrente As String

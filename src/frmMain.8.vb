@@ -176,53 +176,6 @@ incluirAno:
 
     End Sub
 
-    ''' <summary>
-    ''' Swallowing every key leaves the list as the only way to pick a year.
-    ''' cmbAno_SelectedIndexChanged relies on this to get a numeric SelectedItem.
-    ''' </summary>
-    Private Sub cmbAno_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbAno.KeyDown
-        e.Handled = True
-    End Sub
-    Private Sub cmbAno_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbAno.KeyPress
-        e.Handled = True
-    End Sub
-
-
-    Private Sub cmbAno_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAno.SelectedIndexChanged
-        cmbMes.SelectedIndex = 0    'inicializar com Todos
-
-        ' The balance is shown with a comma decimal until it is recalculated.
-        Me.lblSaldoMensalAnterior.Text = "0,00"
-        'Vai ser atualizado mais tarde
-
-        'picotar o conteudo dos grids para refazer a tela
-        Dim temp As Boolean
-
-        ' Tabela Livro 
-        temp = dSetLivroMes.Tables.Count > 0
-        ' Only the rows are cleared, not the tables, so the column schema stays in place for the
-        ' next fill.
-        If temp Then
-            temp = dSetLivroMes.Tables(0).Rows.Count > 0
-            If temp Then dSetLivroMes.Tables(0).Rows.Clear()
-        End If
-        'picotar as entradas deste dia!!!
-        temp = dSetEntrada.Tables.Count > 0
-        If temp Then
-            temp = dSetEntrada.Tables(0).Rows.Count > 0
-            If temp Then dSetEntrada.Tables(0).Rows.Clear()
-        End If
-        'picotar as saidas deste dia!!!
-        temp = dSetSaida.Tables.Count > 0
-        If temp Then
-            temp = dSetSaida.Tables(0).Rows.Count > 0
-            If temp Then dSetSaida.Tables(0).Rows.Clear()
-        End If
-
-        'guardar o ano atual para uso dos forms
-        anoSelecionado = Convert.ToInt32(Me.cmbAno.SelectedItem)
-
-    End Sub
 
 
 
@@ -248,26 +201,6 @@ incluirAno:
             myConexao.Close()
         End Try
 
-    End Sub
-
-    Private Sub btnNovaE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNovaE.Click
-        'preparar a tela para uma nova entrada...
-        ConfigurarNovaEntrada()
-        Me.cmbHistoricoE.DroppedDown = True
-    End Sub
-
-    Private Sub btnNovaS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNovaS.Click
-        'preparar a tela para uma nova saída
-        ConfigurarNovaSaida()
-        Me.cmbHistoricoS.DroppedDown = True
-    End Sub
-
-    Private Sub tstListagem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstListagem.Click
-        frmRelatorio.Show()
-    End Sub
-
-    Private Sub mnuEmpresa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEmpresa.Click
-        frmEmpresa.Show()
     End Sub
 
     Private Sub mnuLimparLivro2_ClickOLDOLD(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -349,101 +282,6 @@ incluirAno:
         End Try
     End Sub
 
-    ''' <summary>
-    ''' The function loads the previous year's table into dSetLivroAnterior and returns False when
-    ''' it cannot be read.
-    ''' </summary>
-    Function PreencherDSetLivroAnterior() As Boolean
-        If dSetLivroAnterior.Tables.Count > 0 Then dSetLivroAnterior.Tables.Clear()
-        Try
-            myConexao.Open()
-
-            Dim strSql As String
-            strSql = String.Empty
-            ' strLivroVersao must be at least 9 characters, with the year at positions 5 to 8. For
-            ' example, "Livro2025" gives "2025", then 2024 and "Livro2024". A shorter or
-            ' non-numeric name throws here, inside the Try, and the function returns False.
-            Dim str1 As String = strLivroVersao.Substring(5, 4)
-            Dim i As Integer = Integer.Parse(str1)
-            i -= 1
-
-            Dim strTableAnterior As String = "Livro" & Convert.ToString(i)
-
-            strSql = "SELECT * FROM "
-            strSql &= strTableAnterior
-            strSql &= " ORDER BY Dia"
-            Dim olCmd As New OleDbCommand(strSql, myConexao)
-
-            objAdaptador.SelectCommand = olCmd
-            objAdaptador.Fill(dSetLivroAnterior, "livroanterior")
-
-        Catch ex As Exception
-            MsgBox("Livro Caixa  não encontrado. Veja na Ajuda como recuperar sua base de dados." & vbCrLf & ex.Message, MsgBoxStyle.Information, "Livro Caixa não foi localizado...")
-            ' The connection is still closed by Finally before False reaches the caller.
-            Return False
-        Finally
-            myConexao.Close()
-        End Try
-        Return True
-    End Function
-
-    Private Sub btnExcluirE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExcluirE.Click
-        'localiza a  linha no DSet a ser apagada
-        Dim rc As Integer   'linha selecionada
-        Dim i As Integer    'varrer uma linha
-        Dim valHist As Decimal  'historico da linha
-        Dim valTotE As Decimal
-        Dim strhist As String
-
-
-        ' A negative index means no row is selected in the entry grid.
-        If indexGridE < 0 Then
-            btnExcluirE.Enabled = False
-            Exit Sub
-        End If
-
-        rc = dSetEntrada.Tables(0).Rows.Count
-        For i = 0 To dSetEntrada.Tables(0).Rows.Count - 1
-            If i = indexGridE Then          'o historico selecionado
-                'tirar o valor do historico selecionado do campo Totalizadores
-                strhist = Me.txtValorE.Text
-                ' The amount subtracted is the one shown in txtValorE. Text that does not parse
-                ' counts as 0, which leaves the total unchanged.
-                Try
-                    valHist = Decimal.Parse(strhist, NumberStyles.Currency)
-                Catch ex As Exception
-                    valHist = 0
-                End Try
-                'valor acumulado do mes das entradas
-                strhist = Me.lblTotalEntrada.Text
-                Try
-                    valTotE = Decimal.Parse(strhist, NumberStyles.Currency)
-                Catch ex As Exception
-                    valTotE = 0
-                End Try
-                ' For example, a total of 1500.00 minus an entry of 200.00 gives 1300.00, shown
-                ' with the current culture's separators.
-                valTotE = Decimal.Subtract(valTotE, valHist)
-                Me.lblTotalEntrada.Text = Format(valTotE, "###,###,##0.00")
-
-                'apagar a linha através do Dset
-                dSetEntrada.Tables(0).Rows(indexGridE).Delete()
-                'redefinir display da nova entrada e limpar o grid com index=-1
-                ConfigurarNovaEntrada()
-                Me.txtHistoricoEC.Focus()
-                Me.btnExcluirE.Enabled = False
-                Me.btnSalvarE.Enabled = False
-                Me.btnAtualizarLC.Enabled = True
-                ' ESexcluida together with the enabled btnAtualizarLC marks that there are changes
-                ' not yet saved.
-                ESexcluida = True
-                ' Only one row is removed for each click.
-                Exit For
-            End If
-        Next
-
-    End Sub
-
     Private Sub btnExcluirE_ClickOLD(ByVal sender As System.Object, ByVal e As System.EventArgs)
         'localiza a  linha no DSet a ser apagada
         Dim rc As Integer   'linha selecionada
@@ -466,55 +304,6 @@ incluirAno:
                 Me.btnSalvarE.Enabled = False
                 Me.btnAtualizarLC.Enabled = True
                 ESexcluida = True
-            End If
-        Next
-
-    End Sub
-
-    Private Sub btnExcluirS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExcluirS.Click
-        'localiza a  linha no DSet a ser apagada
-        Dim rc As Integer   'linha selecionada
-        Dim i As Integer    'varrer uma linha
-        Dim valHist As Decimal  'historico da linha
-        Dim valTotS As Decimal
-        Dim strhist As String
-
-
-        If indexGridS < 0 Then
-            btnExcluirS.Enabled = False
-            Exit Sub
-        End If
-
-        'tirar o valor do historico selecionado do campo Totalizadores
-        strhist = Me.txtValorS.Text
-        Try
-            valHist = Decimal.Parse(strhist, NumberStyles.Currency)
-        Catch ex As Exception
-            valHist = 0
-        End Try
-        'valor acumulado do mes das saidas
-        strhist = Me.lblTotalSaida.Text
-        Try
-            valTotS = Decimal.Parse(strhist, NumberStyles.Currency)
-        Catch ex As Exception
-            valTotS = 0
-        End Try
-        valTotS = Decimal.Subtract(valTotS, valHist)
-        Me.lblTotalSaida.Text = Format(valTotS, "###,###,##0.00")
-
-        rc = dSetSaida.Tables(0).Rows.Count
-        For i = 0 To dSetSaida.Tables(0).Rows.Count - 1
-            If i = indexGridS Then          'o historico selecionado
-                'apagar a linha através do Dset
-                dSetSaida.Tables(0).Rows(indexGridS).Delete()
-                'redefinir display da nova entrada e limpar o grid com index=-1
-                ConfigurarNovaSaida()
-                Me.txtHistoricoSC.Focus()
-                Me.btnExcluirS.Enabled = False
-                Me.btnSalvarS.Enabled = False
-                Me.btnAtualizarLC.Enabled = True
-                ESexcluida = True
-                Exit For
             End If
         Next
 

@@ -190,7 +190,7 @@ saiu2:
 
 
     'VAI AO MES SELECIONADO No livro.
-    Private Sub cmbMes_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbMes_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMes.SelectedIndexChanged
         cliqueGridLivro = False
         picMesAnterior.Enabled = True
         picMesSeguinte.Enabled = True
@@ -305,7 +305,7 @@ saiu2:
         End If
     End Sub
 
-    Private Sub cmbHistoricoE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub cmbHistoricoE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbHistoricoE.KeyDown
         ' Enter moves from the history combo to the free-text history field with its text
         ' selected.
         If e.KeyCode = Keys.Enter Then
@@ -315,19 +315,19 @@ saiu2:
         End If
     End Sub
 
-    Private Sub txtHistoricoEC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtHistoricoEC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHistoricoEC.Click
         ' Leading and trailing spaces are dropped as soon as the field is clicked.
         txtHistoricoEC.Text = Trim(txtHistoricoEC.Text)
     End Sub
 
-    Private Sub txtHistoricoEC_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtHistoricoEC_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHistoricoEC.KeyDown
         ' Enter moves on to the value field.
         If e.KeyCode = Keys.Enter Then
             txtValorE.Focus()
         End If
     End Sub
 
-    Private Sub cmbHistoricoS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub cmbHistoricoS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbHistoricoS.KeyDown
         If e.KeyCode = Keys.Enter Then
             txtHistoricoSC.Focus()
             txtHistoricoSC.SelectAll()
@@ -335,11 +335,11 @@ saiu2:
         End If
     End Sub
 
-    Private Sub txtHistoricoSC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtHistoricoSC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHistoricoSC.Click
         txtHistoricoSC.Text = Trim(txtHistoricoSC.Text)
     End Sub
 
-    Private Sub txtHistoricoSC_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtHistoricoSC_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHistoricoSC.KeyDown
         If e.KeyCode = Keys.Enter Then
             txtValorS.Focus()
         End If
@@ -349,7 +349,7 @@ saiu2:
         Me.Close()
     End Sub
 
-    Private Sub tstSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstSair.Click
         Me.Close()
     End Sub
 

@@ -56,9 +56,9 @@ Partial Public Class frmMainFlow
     End Sub
 
     ''' <summary>
-    ''' Purges every livro row of a past fiscal year. Only years strictly before the current
-    ''' calendar year are accepted; the current year or a later one returns silently and deletes
-    ''' nothing.
+    ''' Drops the EntradaSaida, Saldo and SaldoAnterior tables of a past fiscal year. Only years
+    ''' strictly before the current calendar year are accepted; the current year or a later one
+    ''' returns silently and deletes nothing.
     ''' </summary>
     Private Sub ExcluirAnoFiscal(ByVal anoExcluir As Integer)
 
@@ -80,12 +80,10 @@ Partial Public Class frmMainFlow
             'a intenção de deletar todas as tabelas Saldo, mas se quando necessário, teremos esta rotina
             Dim strSQL As String
 
-            strSQL = "DELETE * FROM livro WHERE DatePart('yyyy',[dia])=parAno"
+            ' The year's entries and balances are its own tables: dropping them removes the year.
+            strSQL = "DROP TABLE EntradaSaida" & anoExcluir
 
-            Dim myCmd As New FbCommand(strSQL, myConexao) 'usar em parâmetro
-
-            ' The year is bound as a parameter, not concatenated into the SQL text.
-            myCmd.Parameters.Add("parAno", FbDbType.Integer).Value = anoExcluir
+            Dim myCmd As New FbCommand(strSQL, myConexao)
 
             Try
                 myConexao.Open()
@@ -103,10 +101,12 @@ Partial Public Class frmMainFlow
                 myConexao.Close()
 
             End Try
+            If ApagarTableSaldo(anoExcluir) = False Then Exit Sub
+            ExcluirTable("SaldoAnterior" & anoExcluir)
         End If
     End Sub
 
-    Private Sub mnuPropriedade_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuPropriedade_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstPropriedade.Click
         PropriedadesDoLivro()
     End Sub
 
@@ -135,7 +135,7 @@ Partial Public Class frmMainFlow
 
         ' Opened modally, unlike the search and history windows, so the main window waits for it
         ' to close.
-        frmSenhaMaster2.ShowDialog()
+        frmSenhaMaster.ShowDialog()
 
     End Sub
 
@@ -148,6 +148,22 @@ Partial Public Class frmMainFlow
 
         frmEntrarSerial.ShowDialog()
 
+    End Sub
+    Private Sub mnuSerialAtual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSerialAtual.Click
+        frmSerialAtual.Show()
+    End Sub
+
+    Private Sub mnuEmpresa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEmpresa.Click
+        ' As empresas são editadas na janela inicial: fecha o livro e volta a ela, com a empresa aberta selecionada.
+        Me.Close()
+    End Sub
+
+    Private Sub RedeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RedeToolStripMenuItem.Click
+        If (versaoClient) Then
+            frmRede_Cliente.Show()
+        Else
+            frmRede.Show()
+        End If
     End Sub
 
 #End Region
@@ -198,7 +214,7 @@ Partial Public Class frmMainFlow
                 Dim ano As String = Format(Now.Date, "yyyy")
                 ' The default name starts with year_month_day, so backups in the folder sort by
                 ' date.
-                Dim strNomeArquivo As String = ano & "_" & mes & "_" & dia & "_livrocaixaME.accdb"
+                Dim strNomeArquivo As String = ano & "_" & mes & "_" & dia & "_" & strLivroCorrente
                 dlgArquivo.FileName = strNomeArquivo
                 ' The overwrite question is asked once by the message below. Declining it reopens
                 ' the dialog instead of leaving.
@@ -240,7 +256,7 @@ Partial Public Class frmMainFlow
         End Try
 
         ' linha abaixo tem caminho completo do que será copiado
-        Dim strorigem As String = dirAtual & "\livrocaixaME.accdb"
+        Dim strorigem As String = dirAtual & "\DadosFB\" & strLivroCorrente
 
         ' se acima deu erro não passa daqui
         Try
@@ -249,7 +265,7 @@ Partial Public Class frmMainFlow
             My.Computer.FileSystem.CopyFile(strorigem, strDirName, True)
             MsgBox("Banco de dados copiado com sucesso!", MsgBoxStyle.Information, "Backup efetuado...")
         Catch ex As Exception
-            ' excessão aqui significa que não existe livrocaixa.accdb. Caso após atualização seja corrompido,
+            ' excessão aqui significa que não existe o livro da empresa. Caso após atualização seja corrompido,
             ' antes o usuário terá o backup
             MsgBox("Banco de dados inexistente ou corrompido." & vbCrLf &
                              "Use o menu Cópia de Segurança/Restaurar Banco de Dados para recuperar sua base de dados." & vbCrLf &
@@ -311,7 +327,7 @@ Partial Public Class frmMainFlow
 
         Dim resp As MsgBoxResult
         resp = MsgBox("Selecione um backup válido para restaurar. " & vbCrLf &
-                      "O bdados anterior será renomeado para OLDlivrocaixa.accdb.", MsgBoxStyle.Information + MsgBoxStyle.OkCancel,
+                      "O bdados anterior será renomeado para OLD" & strLivroCorrente & ".", MsgBoxStyle.Information + MsgBoxStyle.OkCancel,
                       "Arquivo de backup para restaurar...")
         ' Cancelling here leaves before any file is copied.
         If resp = MsgBoxResult.Cancel Then Exit Sub
@@ -334,7 +350,7 @@ Partial Public Class frmMainFlow
         ' source. The loop repeats until the user confirms, and Cancel leaves without changes.
         While booFileExists = False
             Dim dlgArquivo As New SaveFileDialog
-            dlgArquivo.Filter = "Banco de dados Access(*.accdb)|*.accdb"
+            dlgArquivo.Filter = "Banco de dados Firebird(*.FDB)|*.FDB"
             dlgArquivo.Title = "Restaurar o banco de dados do LivroCaixa"
             dlgArquivo.InitialDirectory = ePasta
             dlgArquivo.FileName = ""
@@ -358,12 +374,14 @@ Partial Public Class frmMainFlow
             End If
         End While
 
-        'AQUI A CÓPIA É EFETUADA PARA GERAR O ARQUIVO OLDlivrocaixaME.accdb 
+        'AQUI A CÓPIA É EFETUADA PARA GERAR O ARQUIVO OLD<livro da empresa>
         'para a pasta do programa (AppPath) 
-        arquivoOrigem = dirAtual & "\livrocaixaME.accdb"
+        arquivoOrigem = dirAtual & "\DadosFB\" & strLivroCorrente
         ' The current database is copied aside first and the OLD file is overwritten each time, so
         ' only the copy from the latest restore is kept.
-        arquivoDestino = dirAtual & "\OLDlivrocaixaME.accdb"
+        arquivoDestino = dirAtual & "\OLD" & strLivroCorrente
+        ' Firebird closes the book file before it is replaced.
+        FbConnection.ClearAllPools()
 
         Try
             ' If this copy fails, the routine stops before the current database is replaced. A
@@ -378,7 +396,7 @@ Partial Public Class frmMainFlow
 
         'AQUI A CÓPIA RECUPERA O ARQUIVO ESPECIFICADO POR arquivoParaRestaurar 
         'para a pasta do programa (AppPath)
-        arquivoDestino = dirAtual & "\livrocaixaME.accdb"
+        arquivoDestino = dirAtual & "\DadosFB\" & strLivroCorrente
         arquivoOrigem = arquivoParaRestaurar
         Try
             ' If this copy fails, the OLD copy made above is still in the program folder.
@@ -501,12 +519,12 @@ Partial Public Class frmMainFlow
 
             ' Como no ano aberto as colunas idlivro são similares...basta ordenar o retorno como um único 
             ' record
-            Dim strSQL As String = "SELECT TOP 1 dia, saldo FROM livro WHERE DatePart('yyyy',[dia])=parAno" &
-                                   " ORDER BY dia DESC"
+            Dim strSQL As String = "SELECT FIRST 1 DiaSaldoAtual, SaldoAtual FROM Saldo" & anoExcluir &
+                                   " WHERE EXTRACT(YEAR FROM DiaSaldoAtual)=@parAno ORDER BY DiaSaldoAtual DESC"
 
             Dim myCmd As New FbCommand(strSQL, myConexao)
 
-            myCmd.Parameters.Add("parAno", FbDbType.Integer).Value = anoExcluir
+            myCmd.Parameters.Add("@parAno", FbDbType.Integer).Value = anoExcluir
 
             objAdaptador.SelectCommand = myCmd
 

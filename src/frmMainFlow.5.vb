@@ -353,7 +353,7 @@ Partial Public Class frmMainFlow
 
     End Sub
 
-    Private Sub btnZerarLinha_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnZerarLinha_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZerarLinha.Click
         ' A negative intIdLivro disables the button and stops.
         If intIdLivro < 0 Then
             Me.btnZerarLinha.Enabled = False

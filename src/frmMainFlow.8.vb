@@ -264,7 +264,7 @@ Partial Public Class frmMainFlow
         parameter.SourceColumn = "SaldoAtual"
         ' Historico is sent as CHAR with size 25.
         objAdaptador.InsertCommand.Parameters.Add("parHistorico", FbDbType.Char, 25, "Historico")
-        objAdaptador.Update(Me.dSetSaldo.Tables(0))
+        objAdaptador.Update(dSetSaldo.Tables(0))
 
     End Sub
 
@@ -304,7 +304,7 @@ Partial Public Class frmMainFlow
         parameter.SourceColumn = "SaldoAtual"
         objAdaptador.InsertCommand.Parameters.Add("parHistorico", FbDbType.Char, 25, "Historico")
 
-        objAdaptador.Update(Me.dSetSaldo.Tables(0))
+        objAdaptador.Update(dSetSaldo.Tables(0))
 
     End Sub
 
@@ -548,7 +548,7 @@ Partial Public Class frmMainFlow
 
         Return False
     End Function
-    Private Sub picMesSeguinte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picMesSeguinte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picMesSeguinte.Click
         'exibe o mês seguinte e atualiza grid livro
         If mesSelecionado = 12 Then Exit Sub
         salvarES = SalvarESeditada()
@@ -568,7 +568,7 @@ Partial Public Class frmMainFlow
 
     End Sub
 
-    Private Sub picMesAnterior_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picMesAnterior_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picMesAnterior.Click
         'exibe o mês anterior e atualiza grid livro
         If mesSelecionado <= 1 Then Exit Sub
         salvarES = SalvarESeditada()
@@ -591,12 +591,23 @@ Partial Public Class frmMainFlow
         frmRelatorio.tstLivro.PerformClick()
         frmRelatorio.ShowDialog()
     End Sub
+    Private Sub tstListagem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstListagem.Click
+        frmRelatorio.Show()
+    End Sub
     Private Sub tstHistorico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstHistorico.Click
         frmHistorico2.Show()
 
     End Sub
 
     Private Sub mnuExcluirAnoFiscal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExcluirAnoFiscal.Click
+        Dim resp As MsgBoxResult = MsgBox("O LivroCaixa" & anoSelecionado & " e todos os seus lançamentos serão excluídos." & vbCrLf &
+                                          "Continua??", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Excluir ano fiscal...")
+        If resp <> MsgBoxResult.Yes Then Exit Sub
+
+        ExcluirAnoFiscal(anoSelecionado)
+        ' Abre o ano mais recente que restou.
+        UpdateMultiLivro()
+        mnuAbrirMultiLivro.SelectedIndex = indexAnoMultiLivro
     End Sub
 
     Private Sub frmMainFlow_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged

@@ -11,7 +11,7 @@ Partial Public Class frmMainFlow
     ''' be added. The current description id is saved first because the dialog overwrites
     ''' intIdHistorico.
     ''' </summary>
-    Private Sub picIncluirHistoricoE_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub picIncluirHistoricoE_Click(sender As System.Object, e As System.EventArgs) Handles picIncluirHistoricoE.Click
         Dim z, w, IdHistoricoSaida As Integer, y As String
 
         ' Stays True only while the dialog is open. Every exit path below sets it back to False.
@@ -41,7 +41,6 @@ Partial Public Class frmMainFlow
         Next
         ' w stays 0 when no row has the new id, so the first item is selected in that case.
         cmbHistoricoE.SelectedIndex = w
-        cmbHistoricoE.SelectedItem = DisplayRectangle
         apenasInsHistorico = False
 
     End Sub
@@ -49,7 +48,7 @@ Partial Public Class frmMainFlow
     ''' <summary>
     ''' Same flow as picIncluirHistoricoE_Click, but for the expense kind and dSetHistoricoS.
     ''' </summary>
-    Private Sub picIncluirHistoricoS_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub picIncluirHistoricoS_Click(sender As System.Object, e As System.EventArgs) Handles picIncluirHistoricoS.Click
         Dim z, w, IdHistoricoSaida As Integer, y As String
         apenasInsHistorico = True
         IdHistoricoSaida = intIdHistorico
@@ -74,7 +73,6 @@ Partial Public Class frmMainFlow
             End If
         Next
         cmbHistoricoS.SelectedIndex = w
-        cmbHistoricoS.SelectedItem = DisplayRectangle
         apenasInsHistorico = False
     End Sub
 
@@ -97,16 +95,17 @@ Partial Public Class frmMainFlow
         Next
     End Sub
 
-    Private Sub tstPessoa_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tstPessoa_Click(sender As System.Object, e As System.EventArgs) Handles tstPessoa.Click
         frmPessoa.lblInserir.Visible = False
         frmPessoa.ShowDialog()
+        PreencherComboPessoa()
     End Sub
 
     ''' <summary>
     ''' The target combo is chosen by the sender's control name ("picPessoaE" or "picPessoaS").
     ''' Renaming either picture box stops its branch from running.
     ''' </summary>
-    Private Sub picPessoaS_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub picPessoaS_Click(sender As System.Object, e As System.EventArgs) Handles picPessoaS.Click, picPessoaE.Click
 
         Dim z, w, IdPessoaSaida As Integer
         apenasInsPessoa = True
@@ -124,6 +123,9 @@ Partial Public Class frmMainFlow
             Exit Sub
 
         ElseIf intIdPessoa > 0 Then
+            formLoading = True
+            PreencherComboPessoa()
+            formLoading = False
 
             ' 条件Clientes
             If DirectCast(sender, PictureBox).Name.Equals("picPessoaE") Then
@@ -133,7 +135,6 @@ Partial Public Class frmMainFlow
                 For z = 0 To dSetPessoa.Tables(0).Rows.Count - 1
                     If Convert.ToInt32(dSetPessoa.Tables(0).Rows(z).Item(0)) = intIdPessoa Then
                         cmbPessoaE.SelectedIndex = z
-                        cmbPessoaE.SelectedItem = DisplayRectangle
                         cmbPessoaE.Text = Convert.ToString(dSetPessoa.Tables(0).Rows(z).Item(1))
                         txtCpfCnpjE.Text = Convert.ToString(dSetPessoa.Tables(0).Rows(z).Item(3))
                         Exit For
@@ -148,7 +149,6 @@ Partial Public Class frmMainFlow
                 For w = 0 To dSetPessoa.Tables(0).Rows.Count - 1
                     If Convert.ToInt32(dSetPessoa.Tables(0).Rows(w).Item(0)) = intIdPessoa Then
                         cmbPessoaS.SelectedIndex = w
-                        cmbPessoaS.SelectedItem = DisplayRectangle
                         txtCpfCnpjS.Text = Convert.ToString(dSetPessoa.Tables(0).Rows(w).Item(3))
                         Exit For
                     End If
@@ -207,7 +207,7 @@ Partial Public Class frmMainFlow
     ''' Any accepted key means the user is typing a free name instead of picking a listed person.
     ''' The person id is then dropped (-1) and the CPF/CNPJ box is cleared.
     ''' </summary>
-    Private Sub cmbPessoaE_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub cmbPessoaE_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles cmbPessoaE.KeyPress, cmbPessoaS.KeyPress
 
         ' Declara variáveis
         Dim aceito As Boolean
@@ -256,7 +256,7 @@ Partial Public Class frmMainFlow
     ''' <summary>
     ''' The handler serves both person combos and tells them apart by control name.
     ''' </summary>
-    Private Sub cmbPessoaE_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub cmbPessoaE_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbPessoaE.SelectedIndexChanged, cmbPessoaS.SelectedIndexChanged
         Dim indexPessoa As Integer
 
         If formLoading = True Then Exit Sub
@@ -396,7 +396,7 @@ Partial Public Class frmMainFlow
                         ' Tens and units are joined with " e ", for example 35 becomes "Trinta e
                         ' Cinco".
                         getDecimal = strVetor(number \ 10 - 2) & " e " & _
-                            getDecimal(Convert.ToByte(number Mod 10)) & " "
+                            getDecimal(Convert.ToByte(number Mod 10))
                     End If
                 Case Else
                     getDecimal = ""
@@ -438,7 +438,7 @@ Partial Public Class frmMainFlow
                                                 "Oitenta", "Noventa"}
 
                     If number Mod 10 = 0 Then
-                        getInteger = strVetor(number \ 10 - 2)
+                        getInteger = strVetor(number \ 10 - 2) & " "
                     Else
 
                         getInteger = strVetor(number \ 10 - 2) & " e " & _
@@ -448,7 +448,7 @@ Partial Public Class frmMainFlow
                 ' 100 alone is "Cem". From 101 upward the hundreds word is "Cento", as in "Cento e
                 ' Um".
                 Case 100
-                    getInteger = "Cem"
+                    getInteger = "Cem "
 
                 Case 101 To 999
                     Dim strVetor() As String = {"Cento", "Duzentos", "Trezentos", _
@@ -474,7 +474,7 @@ Partial Public Class frmMainFlow
                         ' example, 1050 becomes "Mil e Cinquenta" and 1250 becomes "Mil, Duzentos
                         ' e Cinquenta".
                         Case Is = 0
-                            getInteger = "Mil"
+                            getInteger = "Mil "
                         Case Is <= 100
                             getInteger = "Mil e " & getInteger(number Mod 1000)
                         Case Else
@@ -488,7 +488,7 @@ Partial Public Class frmMainFlow
                         Case Is = 0
                             ' The leading thousands count is spelled recursively. For example,
                             ' 25000 becomes getInteger(25) followed by "Mil".
-                            getInteger = getInteger(number \ 1000) & "Mil"
+                            getInteger = getInteger(number \ 1000) & "Mil "
                         Case Is <= 100
                             getInteger = getInteger(number \ 1000) & "Mil e " & _
                                 getInteger(number Mod 1000)
@@ -504,7 +504,7 @@ Partial Public Class frmMainFlow
                         Case Is = 0
                             ' Exactly one million uses "Hum Milhão". Other values in this range
                             ' spell the leading 1 through getInteger.
-                            getInteger = "Hum Milhão"
+                            getInteger = "Hum Milhão "
                         Case Is <= 100
                             getInteger = getInteger(number \ 1000000) & _
                                 "Milhão e " & getInteger(number Mod 1000000)
@@ -518,7 +518,7 @@ Partial Public Class frmMainFlow
                     sobra = number Mod 1000000
                     Select Case sobra
                         Case Is = 0
-                            getInteger = getInteger(number \ 1000000) & " Milhões"
+                            getInteger = getInteger(number \ 1000000) & "Milhões "
                         Case Is <= 100
                             getInteger = getInteger(number \ 1000000) & _
                                 "Milhões e " & getInteger(number Mod 1000000)
@@ -532,7 +532,7 @@ Partial Public Class frmMainFlow
                     sobra = number Mod 1000000000
                     Select Case sobra
                         Case Is = 0
-                            getInteger = "Hum Bilhão"
+                            getInteger = "Hum Bilhão "
                         Case Is <= 100
                             getInteger = getInteger(number \ 1000000000) & _
                                 "Bilhão e " & getInteger(number Mod 1000000000)
@@ -548,7 +548,7 @@ Partial Public Class frmMainFlow
                     Select Case sobra
                         Case Is = 0
                             getInteger = getInteger(number \ 1000000000) & _
-                                " Bilhões"
+                                "Bilhões "
                         Case Is <= 100
                             getInteger = getInteger(number \ 1000000000) & _
                                 "Bilhões e " & getInteger(number Mod 1000000000)
@@ -563,25 +563,25 @@ Partial Public Class frmMainFlow
 
     End Function
 
-    Private Sub tstRecibo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tstRecibo_Click(sender As System.Object, e As System.EventArgs) Handles tstRecibo.Click
         fromTstRecibo = True
 
-        frmRecibo.lblAnoTitulo.Visible = True
-        frmRecibo.lblAno.Visible = True
+        frmRecibo2.lblAnoTitulo.Visible = True
+        frmRecibo2.lblAno.Visible = True
 
-        frmRecibo.pnlSelPessoa.Visible = True
-        frmRecibo.pnlRecibo.Enabled = False
+        frmRecibo2.pnlSelPessoa.Visible = True
+        frmRecibo2.pnlRecibo.Enabled = False
 
-        frmRecibo.lblDiaTitulo.Visible = False
-        frmRecibo.lblDia.Visible = False
+        frmRecibo2.lblDiaTitulo.Visible = False
+        frmRecibo2.lblDia.Visible = False
 
         ' Characters 5 to 8 of strSaldoVersao are shown as the year. The string must be at least 9
         ' characters long, or Substring throws.
-        frmRecibo.lblAno.Text = strSaldoVersao.Substring(5, 4)
+        frmRecibo2.lblAno.Text = strSaldoVersao.Substring(5, 4)
         frmRecibo2.ShowDialog()
     End Sub
 
-    Private Sub btnRecibo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRecibo_Click(sender As System.Object, e As System.EventArgs) Handles btnRecibo.Click
         fromTstRecibo = False
         Dim dia As Date = Now
 
@@ -623,6 +623,33 @@ Partial Public Class frmMainFlow
         Preencher_dSetRecibo_diaSelecionado(intIdPessoa_paraRecibo)
 
         frmRecibo.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Fills dSetRecibo with the entries of the selected day on the open tab (incomes or expenses)
+    ''' whose person is idPessoaX (-1: entries with no person), and arrRecibo with the person's name
+    ''' (0), CPF/CNPJ (1) and the day (2).
+    ''' </summary>
+    Sub Preencher_dSetRecibo_diaSelecionado(ByVal idPessoaX As Integer)
+        Dim dSetES As DataSet = dSetEntrada
+        If tabES.SelectedIndex = 1 Then dSetES = dSetSaida
+
+        If dSetRecibo.Tables.Count > 0 Then dSetRecibo.Tables.Clear()
+        dSetRecibo.Tables.Add(dSetES.Tables(0).Clone())
+        For Each rowES As DataRow In dSetES.Tables(0).Rows
+            If rowES.RowState = DataRowState.Deleted Then Continue For
+            If Convert.ToInt32(IIf(IsDBNull(rowES("IdPessoa")), -1, rowES("IdPessoa"))) = idPessoaX Then dSetRecibo.Tables(0).ImportRow(rowES)
+        Next
+
+        arrRecibo(0) = String.Empty
+        arrRecibo(1) = String.Empty
+        For Each rowPessoa As DataRow In dSetPessoa.Tables(0).Rows
+            If Convert.ToInt32(rowPessoa.Item(0)) = idPessoaX Then
+                arrRecibo(0) = Trim(Convert.ToString(rowPessoa.Item(1)))
+                arrRecibo(1) = Trim(Convert.ToString(rowPessoa.Item(3)))
+            End If
+        Next
+        arrRecibo(2) = lblDiaE.Text
     End Sub
 
 End Class

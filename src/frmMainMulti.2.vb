@@ -430,7 +430,7 @@ Partial Public Class frmMainMulti
 
     End Function
 
-    Private Sub btnExcluirEmpresa_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnExcluirEmpresa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExcluirEmpresa.Click
 
         ' Without a selected company id, the button is disabled and nothing is deleted.
         If intIdEmpresa <= 0 Then
@@ -601,7 +601,7 @@ Partial Public Class frmMainMulti
     End Sub
 
 
-    Private Sub mnuProprietario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuProprietario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProprietario.Click
         frmProprietario.ShowDialog()
 
 

@@ -313,7 +313,7 @@ Partial Public Class frmMainMulti
 
 #Region "Backup e restauração do banco"
 
-    Private Sub mnuCopiarDados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuCopiarDados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCopiarDados.Click
         ' posição para copiar o BACKUP -> \Backup na pasta do programa
 
         'cria pasta Backup na pasta de instalação do programa
@@ -502,7 +502,7 @@ Partial Public Class frmMainMulti
 
     End Sub
 
-    Private Sub mnuRestaurarDados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRestaurarDados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRestaurarDados.Click
         FolderBrowserDialog1.ShowNewFolderButton = False
         FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.MyComputer
         FolderBrowserDialog1.Description = "Selecione a PASTA do backup para restaurar. Normalmente:" _

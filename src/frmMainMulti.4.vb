@@ -245,24 +245,24 @@ Partial Public Class frmMainMulti
 
     End Sub
 
-    Private Sub mnuSobre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuSobre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSobre.Click
         frmSobre.ShowDialog()
     End Sub
 
-    Private Sub mnuContato_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuContato_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuContato.Click
         'usar o formulário sobre
         frmSobre.ShowDialog()
     End Sub
 
-    Private Sub mnuLicenca_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuLicenca_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenca.Click
         frmLicenca.ShowDialog()
     End Sub
 
-    Private Sub mnuTutorial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuTutorial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTutorial.Click
         Help.ShowHelp(Me, "livroME.chm")
     End Sub
 
-    Private Sub mnuLegislacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuLegislacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLegislacao.Click
         Dim frm As New FormCollection
         frm = Application.OpenForms
         Dim strPathReadonly As String
@@ -305,7 +305,7 @@ Partial Public Class frmMainMulti
         frmLeg.ShowDialog()
     End Sub
 
-    Private Sub mnuAbertura_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAbertura_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbertura.Click
         Dim frm As New FormCollection
         frm = Application.OpenForms
 
@@ -345,7 +345,7 @@ Partial Public Class frmMainMulti
 
     End Sub
 
-    Private Sub mnuEncerramento_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuEncerramento_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEncerramento.Click
 
         Dim frm As New FormCollection
         frm = Application.OpenForms
@@ -458,11 +458,11 @@ Partial Public Class frmMainMulti
 
     End Sub
 
-    Private Sub mnuSeguranca_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuSeguranca_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSeguranca.Click
         frmSeguranca.Show()
     End Sub
 
-    Private Sub rdCPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdCPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdCPF.CheckedChanged, rdCnpj.CheckedChanged
 
         'teste qual opção foi selecionada para a máscara do documento
         '**************************************************************
@@ -792,7 +792,7 @@ Partial Public Class frmMainMulti
 
     End Function
 
-    Private Sub mnuRede_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuRede_Click(sender As System.Object, e As System.EventArgs) Handles mnuRede.Click
 
         If (versaoClient) Then
             frmRede_Cliente.Show()

@@ -1,0 +1,30 @@
+Public Class frmSenhaCheck
+
+    Private Sub frmSenhaCheck_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        'sem a senha certa: 0,0,0
+        arrSenha.SetValue(0, 0)
+        arrSenha.SetValue(0, 1)
+        arrSenha.SetValue(0, 2)
+        txtSenha.Text = ""
+    End Sub
+
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+        If Trim(txtSenha.Text) = "" Then Exit Sub
+
+        'ValidaSenha compara com a senha gravada em autor.dll (e avisa se inválida)
+        If ValidaSenha(CodificarSenha(Trim(txtSenha.Text))) Then
+            arrSenha.SetValue(1, 0)
+            arrSenha.SetValue(1, 1)
+            arrSenha.SetValue(1, 2)
+            Me.Close()
+        Else
+            txtSenha.SelectAll()
+            txtSenha.Focus()
+        End If
+    End Sub
+
+    Private Sub btnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelar.Click
+        Me.Close()
+    End Sub
+
+End Class

@@ -1,0 +1,7 @@
+Public Class frmSerial
+
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+        Me.Close()
+    End Sub
+
+End Class
