@@ -920,6 +920,9 @@ Partial Public Class frmMainFlow
         ' FormattedValue returns the text in the column's "###,###,##0.00" format, so the edit box
         ' shows the same text as the grid.
         txtValorE.Text = dGridEntrada.Rows(indexGridE).Cells("ValorES").FormattedValue
+        ' The entry's person (-1: none) in the person combo.
+        intIdPessoa = Convert.ToInt32(IIf(IsDBNull(dGridEntrada.Rows(indexGridE).Cells("IdPessoa").Value), -1, dGridEntrada.Rows(indexGridE).Cells("IdPessoa").Value))
+        cmbPessoaE.SelectedIndex = IndexPessoa(intIdPessoa)
 
         pnlEditarE.Enabled = True
         cmbHistoricoE.SelectAll()
@@ -967,6 +970,9 @@ Partial Public Class frmMainFlow
         txtHistoricoSC.Text = dGridSaida.Rows(indexGridS).Cells("HistoricoComplementar").Value
 
         txtValorS.Text = dGridSaida.Rows(indexGridS).Cells("ValorES").FormattedValue
+        ' The entry's person (-1: none) in the person combo.
+        intIdPessoa = Convert.ToInt32(IIf(IsDBNull(dGridSaida.Rows(indexGridS).Cells("IdPessoa").Value), -1, dGridSaida.Rows(indexGridS).Cells("IdPessoa").Value))
+        cmbPessoaS.SelectedIndex = IndexPessoa(intIdPessoa)
 
         cmbHistoricoS.SelectAll()
         cmbHistoricoS.Focus()

@@ -95,10 +95,23 @@ Partial Public Class frmMainFlow
         Next
     End Sub
 
+    ''' <summary>
+    ''' The row of the person idPessoaX in dSetPessoa, which is also its item in the person combos;
+    ''' -1 when there is none.
+    ''' </summary>
+    Function IndexPessoa(ByVal idPessoaX As Integer) As Integer
+        For k As Integer = 0 To dSetPessoa.Tables(0).Rows.Count - 1
+            If Convert.ToInt32(dSetPessoa.Tables(0).Rows(k).Item(0)) = idPessoaX Then Return k
+        Next
+        Return -1
+    End Function
+
     Private Sub tstPessoa_Click(sender As System.Object, e As System.EventArgs) Handles tstPessoa.Click
         frmPessoa.lblInserir.Visible = False
         frmPessoa.ShowDialog()
+        ' The refilled combos show no person: the register may have changed or dropped the one shown.
         PreencherComboPessoa()
+        intIdPessoa = -1
     End Sub
 
     ''' <summary>

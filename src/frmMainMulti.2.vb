@@ -440,7 +440,7 @@ Partial Public Class frmMainMulti
 
 
         'Se só há uma empresa, impedir exclusão
-        Dim strNomeLivro As String = intIdEmpresa & "livro.FDB"
+        Dim strNomeLivro As String = intIdEmpresa & "livro.fdb"
 
         If dSetEmpresa.Tables.Count > 0 Then
             ' At least one company must always remain, which also keeps cmbEmpresa.SelectedIndex =
@@ -742,6 +742,17 @@ Partial Public Class frmMainMulti
 
         ConfigurarConexaoLivro_Embedded(intIdEmpresa)
 
+    End Sub
+
+    ''' <summary>
+    ''' Abre o livro da empresa selecionada; a janela inicial volta quando o livro é fechado.
+    ''' </summary>
+    Private Sub btnAbrirLivro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAbrirLivro.Click
+        ConfigurarConexaoLivro_Embedded(intIdEmpresa)
+        Dim frmLivro As New frmMainFlow
+        Me.Hide()
+        frmLivro.ShowDialog()
+        Me.Show()
     End Sub
 
 End Class

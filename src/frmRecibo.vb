@@ -43,12 +43,11 @@ Public Class frmRecibo
             Next
             If itens = String.Empty Then Continue For
 
-            Dim pessoa As String = arrRecibo(0) & ", CPF/CNPJ " & arrRecibo(1)
-            Dim empresa As String = Convert.ToString(dSetEmitente.Tables(0).Rows(0).Item(0)) & ", CPF/CNPJ " & Convert.ToString(dSetEmitente.Tables(0).Rows(0).Item(1))
+            Dim pessoa As String = NomeCpf(arrRecibo(0), arrRecibo(1))
             Dim sacado As String = pessoa
-            Dim emitente As String = empresa
+            Dim emitente As String = NomeCpf(dSetEmitente.Tables(0).Rows(0).Item(0), dSetEmitente.Tables(0).Rows(0).Item(1))
             If esX = "F" Then
-                sacado = Convert.ToString(dSetSacado.Tables(0).Rows(0).Item(0)) & ", CPF/CNPJ " & Convert.ToString(dSetSacado.Tables(0).Rows(0).Item(1))
+                sacado = NomeCpf(dSetSacado.Tables(0).Rows(0).Item(0), dSetSacado.Tables(0).Rows(0).Item(1))
                 emitente = pessoa
             End If
 
@@ -63,6 +62,11 @@ Public Class frmRecibo
                 "Assinatura" & vbCrLf & vbCrLf & vbCrLf
         Next
         Return texto
+    End Function
+
+    Private Function NomeCpf(ByVal nome As Object, ByVal cpf As Object) As String
+        NomeCpf = Trim(Convert.ToString(nome))
+        If Trim(Convert.ToString(cpf)) <> String.Empty Then NomeCpf &= ", CPF/CNPJ " & Trim(Convert.ToString(cpf))
     End Function
 
     Private Sub btnSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSair.Click
