@@ -402,9 +402,7 @@ Partial Public Class frmMainMulti
                 If pExtension = ".FDB" Then
                     Dim PasteArquivoName As String = Path.GetFileName(arquivo)
                     dirDestinoFinal = Path.Combine(diretorio, PasteArquivoName)
-                    My.Computer.FileSystem.CopyFile(arquivo, dirDestinoFinal,
-                                            Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs,
-                                            Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                    My.Computer.FileSystem.CopyFile(arquivo, dirDestinoFinal)
                 Else
                     'não é arquivo do tipo base > dados do LivroCaixa
                 End If

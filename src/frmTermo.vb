@@ -27,4 +27,9 @@ Public Class frmTermo
         Me.Close()
     End Sub
 
+    Private Sub frmTermo_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        'aberto com New: liberado ao fechar, como frmHistorico2
+        Me.Dispose()
+    End Sub
+
 End Class

@@ -42,8 +42,11 @@ Public Class FiscalYearTests
                                          f.txtAnoAincluir.Text = ano
                                          f.txtSaldoAnterior.Text = saldo
                                          f.txtDiaSaldoAnterior.Text = dia
-                                         f.btnOk.PerformClick()
-                                         If f.Visible Then f.btnCancelar.PerformClick()
+                                         ' Posted, so that the message boxes it opens are answered.
+                                         f.BeginInvoke(Sub()
+                                                           f.btnOk.PerformClick()
+                                                           If f.Visible Then f.btnCancelar.PerformClick()
+                                                       End Sub)
                                      End Sub)
         Return Ui.Responder(Sub() livro.mnuIncluirAno.PerformClick())
     End Function
@@ -89,7 +92,7 @@ Public Class FiscalYearTests
         Dim proposto As String() = Nothing
         Ui.AoAbrir(Of frmIncluirAno)(Sub(f)
                                          proposto = {f.txtAnoAincluir.Text, f.txtSaldoAnterior.Text, f.txtDiaSaldoAnterior.Text}
-                                         f.btnOk.PerformClick()
+                                         f.BeginInvoke(Sub() f.btnOk.PerformClick())
                                      End Sub)
         Ui.Responder(Sub() livro.mnuIncluirAno.PerformClick())
 
@@ -137,7 +140,7 @@ Public Class FiscalYearTests
         Dim refazer = Function(saldo As String)
                           Ui.AoAbrir(Of frmRefazerSaldos)(Sub(f)
                                                               f.txtSaldoAnterior.Text = saldo
-                                                              f.btnOk.PerformClick()
+                                                              f.BeginInvoke(Sub() f.btnOk.PerformClick())
                                                           End Sub)
                           Return Ui.Responder(Sub() livro.mnuRefazer.PerformClick())
                       End Function
@@ -165,7 +168,7 @@ Public Class FiscalYearTests
         Dim mostrado As String() = Nothing
         Ui.AoAbrir(Of frmLimparLivro)(Sub(f)
                                           mostrado = {f.lblAno.Text, f.txtSaldoAnterior.Text}
-                                          f.btnOk.PerformClick()
+                                          f.BeginInvoke(Sub() f.btnOk.PerformClick())
                                       End Sub)
         Dim msgs = Ui.Responder(Sub() livro.mnuLimparLivro.PerformClick())
 
@@ -182,7 +185,7 @@ Public Class FiscalYearTests
         Dim livro = AbrirLivro()
         CriarArquivoSenha_DLL("senha123")
         Executar("INSERT INTO ENTRADASAIDA" & Now.Year & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (10, 'Venda', 100, 'T')")
-        Ui.AoAbrir(Of frmLimparLivro)(Sub(f) f.btnOk.PerformClick())
+        Ui.AoAbrir(Of frmLimparLivro)(Sub(f) f.BeginInvoke(Sub() f.btnOk.PerformClick()))
         Ui.Responder(Sub() livro.mnuLimparLivro.PerformClick())
 
         Assert.False(limparLivro)

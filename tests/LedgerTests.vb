@@ -19,12 +19,17 @@ Public Class LedgerTests
     <Fact>
     Public Sub Debug_dump()
         Dim livro = AbrirLivro()
-        Dim t As DataTable = dSetLivroMes.Tables(0)
-        Console.WriteLine("cols: " & String.Join(",", t.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)))
-        Console.WriteLine("rows: " & t.Rows.Count & " grid rows " & livro.dGridLivro.Rows.Count & " gridcols " & String.Join(",", livro.dGridLivro.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name & "/" & c.DataPropertyName)))
-        Console.WriteLine("row0: " & String.Join("|", t.Rows(0).ItemArray.Select(Function(o) Convert.ToString(o))))
-        Console.WriteLine("cell: " & Convert.ToString(livro.dGridLivro.Rows(0).Cells(1).Value) & " fmt " & Convert.ToString(livro.dGridLivro.Rows(0).Cells(1).FormattedValue))
-        Console.WriteLine("ds same: " & (livro.dGridLivro.DataSource Is t))
+        For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+        Process.Start("import", "-window root /tmp/h2/p1.png").WaitForExit()
+        Console.WriteLine("rowh " & livro.dGridLivro.Rows(0).Height & " font " & livro.dGridLivro.Font.Name & " " & livro.dGridLivro.Font.Height & " cellfont " & Convert.ToString(livro.dGridLivro.Rows(0).Cells(1).InheritedStyle.Font))
+        livro.dGridLivro.Invalidate() : livro.dGridLivro.Refresh()
+        For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+        Process.Start("import", "-window root -crop 700x300+0+150 /tmp/h2/p2.png").WaitForExit()
+        Console.WriteLine("disp " & livro.dGridLivro.DisplayedRowCount(False) & " first " & livro.dGridLivro.FirstDisplayedScrollingRowIndex & " vis " & livro.dGridLivro.Rows(0).Visible & " colvis " & livro.dGridLivro.Columns(1).Visible & " w " & livro.dGridLivro.Columns(1).Width)
+        For Each r As DataGridViewRow In livro.dGridLivro.Rows : r.Height = 19 : Next
+        For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+        Process.Start("import", "-window root -crop 700x300+0+150 /tmp/h2/p3.png").WaitForExit()
+        livro.Close()
     End Sub
 
 End Class

@@ -20,14 +20,6 @@ Public Class PeopleReceiptTests
         Return livro
     End Function
 
-    ''' <summary>
-    ''' As Ui.AoAbrir, but acao runs from the dialog's own message loop, so that the message boxes it opens
-    ''' are answered by the Responder that is running (its timer does not fire again while it runs acao).
-    ''' </summary>
-    Private Sub AoAbrir(Of T As Form)(acao As Action(Of T))
-        Ui.AoAbrir(Of T)(Sub(f) f.BeginInvoke(New MethodInvoker(Sub() acao(f))))
-    End Sub
-
     Private Function Consultar(sql As String) As Object
         Using cn As New FbConnection(strConexaoLivro)
             cn.Open()
@@ -43,7 +35,7 @@ Public Class PeopleReceiptTests
 
     ''' <summary>Adds a person through frmPessoa opened by the toolbar's Clientes; returns the messages.</summary>
     Private Function Cadastrar(livro As frmMainFlow, nome As String, cpf As String) As List(Of String)
-        AoAbrir(Of frmPessoa)(Sub(p)
+        Ui.AoAbrir(Of frmPessoa)(Sub(p)
                                      p.txtNomePessoa.Text = nome
                                      p.txtCpfCnpj.Text = cpf
                                      p.btnSalvar.PerformClick()
@@ -68,7 +60,7 @@ Public Class PeopleReceiptTests
     ''' <summary>The text of the receipt (frmRecibo) that acao opens.</summary>
     Private Function Recibo(acao As Action) As String
         Dim texto As String = Nothing
-        AoAbrir(Of frmRecibo)(Sub(r)
+        Ui.AoAbrir(Of frmRecibo)(Sub(r)
                                      texto = r.txtRecibo.Text
                                      r.Close()
                                  End Sub)
@@ -80,7 +72,7 @@ Public Class PeopleReceiptTests
     Public Sub Pessoa_incluida_pelo_lancamento_fica_selecionada()
         Dim livro = AbrirLivro()
         Dim inserir, excluir As Boolean
-        AoAbrir(Of frmPessoa)(Sub(p)
+        Ui.AoAbrir(Of frmPessoa)(Sub(p)
                                      inserir = p.lblInserir.Visible
                                      excluir = p.btnExcluir.Enabled
                                      p.txtNomePessoa.Text = "Maria Silva"
@@ -118,7 +110,7 @@ Public Class PeopleReceiptTests
         Assert.Equal(CInt(Consultar("SELECT IDPESSOA FROM PESSOA WHERE NOMEPESSOA = 'Maria Silva'")),
                      CInt(Consultar("SELECT IDPESSOA FROM ENTRADASAIDA" & Now.Year)))
 
-        AoAbrir(Of frmPessoa)(Sub(p)
+        Ui.AoAbrir(Of frmPessoa)(Sub(p)
                                      For Each linha As Integer In {0, 1}
                                          Escolher(p.dGridPessoa, linha)
                                          p.btnExcluir.PerformClick()
@@ -159,7 +151,7 @@ Public Class PeopleReceiptTests
         Lancar(livro, Now.Day - 1, 0, "5,00")
 
         Dim ano As String = Nothing
-        AoAbrir(Of frmRecibo2)(Sub(r)
+        Ui.AoAbrir(Of frmRecibo2)(Sub(r)
                                    ano = r.lblAno.Text
                                    r.cmbPessoa.SelectedIndex = 1
                                    r.btnEmitir.PerformClick()

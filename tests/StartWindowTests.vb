@@ -135,6 +135,7 @@ Public Class StartWindowTests
                                      End Sub)
         Assert.Contains("Senha inválida.", Ui.Responder(Sub() errada.Show()))
         Assert.False(errada.Visible)
+        errada.Dispose()
 
         Dim certa As New frmMainMulti
         Ui.AoAbrir(Of frmSenhaCheck)(Sub(s)

@@ -57,7 +57,10 @@ Public Module Ui
                         textos.Add(CStr(campo.GetValue(f)))
                         f.DialogResult = If(respostas.Length = 0, DialogResult.OK, respostas(Math.Min(textos.Count, respostas.Length) - 1))
                     ElseIf preencher.ContainsKey(f.GetType()) Then
-                        preencher(f.GetType())(f)
+                        ' Posted, not run inside Tick: a message box that the action opens is answered by a later Tick.
+                        Dim aoAbrirForm As Action(Of Form) = preencher(f.GetType())
+                        Dim alvo As Form = f
+                        f.BeginInvoke(Sub() aoAbrirForm(alvo))
                     Else
                         f.DialogResult = DialogResult.Cancel
                     End If
