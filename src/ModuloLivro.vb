@@ -52,8 +52,8 @@ Module ModuloLivro
     Public strSaldoAnteriorVersao As String
     Public strLivroCorrente As String
 
-    Public strConexao_Embedded As String = "User=SYSDBA;Password=masterkey;Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=true;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=1;Database="
-    Public strConexao_NotEmbedded As String = "User=SYSDBA;Password=masterkey;Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=true;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=0;Database="
+    Public strConexao_Embedded As String = "User=SYSDBA;Password=masterkey;Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=false;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=1;Database="
+    Public strConexao_NotEmbedded As String = "User=SYSDBA;Password=masterkey;Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=false;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=0;Database="
     Public myConexao As New FbConnection
     Public strConexaoMain As String
     Public strConexaoModelo As String
@@ -181,7 +181,7 @@ Module ModuloLivro
     Public arrConfigExcluir() As String 'aqui para excluir table Config, Historico, Entrada, Saida, PessoaF/J
     Public anoAincluir As Integer
 
-    Public strConexaoEmbeddedOrServer_Original As String = "User=SYSDBA;Password=masterkey;Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=true;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=0;Database="
+    Public strConexaoEmbeddedOrServer_Original As String = "User=SYSDBA;Password=masterkey;Datasource=localhost;Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=false;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=0;Database="
     Public strConexaoEmbeddedOrServer As String
 
 #Region " Funcoes "

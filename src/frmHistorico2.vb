@@ -330,6 +330,7 @@ End Sub
 
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
         '   ====> D S E T    P R E E N C H E R
+        If dSetHistorico.Tables.Count > 0 Then dSetHistorico.Tables.Clear()
         Try
             myConexao.Open()
             Dim strSQL As String = String.Empty
@@ -464,6 +465,7 @@ End Sub
             'PREENCHER NOVAMENTE O DATASET DE HISTORICO
             '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
             '   ====> D S E T    P R E E N C H E R
+            If dSetHistorico.Tables.Count > 0 Then dSetHistorico.Tables.Clear()
             Try
                 myConexao.Open()
                 Dim strSQL As String = String.Empty

@@ -46,7 +46,7 @@ Partial Class frmLimparLivro
         Me.lblAno.AutoSize = True
         Me.lblAno.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblAno.ForeColor = System.Drawing.Color.Maroon
-        Me.lblAno.Location = New System.Drawing.Point(380, 18)
+        Me.lblAno.Location = New System.Drawing.Point(412, 18)
         Me.lblAno.Name = "lblAno"
         Me.lblAno.Size = New System.Drawing.Size(45, 20)
         Me.lblAno.TabIndex = 1
@@ -118,7 +118,7 @@ Partial Class frmLimparLivro
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Silver
         Me.CancelButton = Me.btnCancelar
-        Me.ClientSize = New System.Drawing.Size(460, 195)
+        Me.ClientSize = New System.Drawing.Size(480, 195)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.lblAno)
         Me.Controls.Add(Me.Label4)

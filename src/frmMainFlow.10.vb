@@ -172,6 +172,7 @@ Partial Public Class frmMainFlow
 
         '(2) Mostrar linhas da Tabela Livro do mes e ano:
         'por exemplo: DatePart(mes)=5 e DatePart(ano)=09
+        myConexao.ConnectionString = strConexaoLivro
         If dSetLivro.Tables.Count > 0 Then
             dSetLivro.Tables.Clear()
         End If
@@ -406,6 +407,7 @@ Partial Public Class frmMainFlow
     Private Sub DetalhesRowSelecionadaGridLivro()
 
         pnlES.Enabled = True
+        myConexao.ConnectionString = strConexaoLivro
 
         Dim tempoEntrada As Integer
         Dim tempoSaida As Integer
@@ -473,6 +475,12 @@ Partial Public Class frmMainFlow
             myConexao.Close()
         End Try
 
+        ' The expense tab is selected before ConfigurarNovaSaida because Focus has no effect on a
+        ' control that is not visible. The focus calls on tabSaida and cmbHistoricoS need that tab
+        ' shown. It is selected before the grids are bound: Mono makes a grid's columns anew the
+        ' first time its tab is shown, which would undo ConfigurarGridES.
+        tabES.SelectedTab = tabSaida
+
         ' Tables(0) exists here only because both Fill calls succeeded; each failure path returns
         ' before this line.
         dGridEntrada.DataSource = dSetEntrada.Tables(0)
@@ -482,11 +490,6 @@ Partial Public Class frmMainFlow
         PreencherHistoricoE()
         PreencherHistoricoS()
         ConfigurarNovaEntrada()
-
-        ' The expense tab is selected before ConfigurarNovaSaida because Focus has no effect on a
-        ' control that is not visible. The focus calls on tabSaida and cmbHistoricoS need that tab
-        ' shown.
-        tabES.SelectedTab = tabSaida
 
         ConfigurarNovaSaida()
 
@@ -1375,6 +1378,7 @@ Partial Public Class frmMainFlow
             Return True
         End If
 
+        myConexao.ConnectionString = strConexaoLivro
         Dim strUpdate_EntradaSaida As String = "UPDATE "
 
         strUpdate_EntradaSaida = strUpdate_EntradaSaida & strEntradaSaidaVersao & " SET IdSaldo=@parIdSaldo, HistoricoES=@parHistoricoES, HistoricoComplementar=@parHistoricoComplementar, ValorES=@parValorES, ES=@parES, IdPessoa=@parIdPessoa WHERE IdES = @parIdES"
@@ -1997,6 +2001,9 @@ Partial Public Class frmMainFlow
         ' missing or no ledger table is found, it stays True.
         formLoading = True
         Me.WindowState = FormWindowState.Maximized
+        ' Mono draws a row's text only when the whole line fits: the rows get the font's height
+        ' plus margins.
+        dGridLivro.RowTemplate.Height = dGridLivro.Font.Height + 6
 
         lblEmpresa.Text = strNomeEmpresa
 

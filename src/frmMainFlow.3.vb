@@ -206,7 +206,7 @@ Partial Public Class frmMainFlow
         Try
             While booFileExists = False
                 Dim dlgArquivo As New SaveFileDialog
-                dlgArquivo.Filter = "Banco de dados Firebird(*.FDB)|*.FDB"
+                dlgArquivo.Filter = "Banco de dados Firebird(*.fdb)|*.fdb"
                 dlgArquivo.Title = "Copiar o banco de dados"
                 dlgArquivo.InitialDirectory = dirAtual & "\backup"
                 Dim dia As String = Format(Now.Date, "dd")
@@ -350,7 +350,7 @@ Partial Public Class frmMainFlow
         ' source. The loop repeats until the user confirms, and Cancel leaves without changes.
         While booFileExists = False
             Dim dlgArquivo As New SaveFileDialog
-            dlgArquivo.Filter = "Banco de dados Firebird(*.FDB)|*.FDB"
+            dlgArquivo.Filter = "Banco de dados Firebird(*.fdb)|*.fdb"
             dlgArquivo.Title = "Restaurar o banco de dados do LivroCaixa"
             dlgArquivo.InitialDirectory = ePasta
             dlgArquivo.FileName = ""
@@ -380,8 +380,6 @@ Partial Public Class frmMainFlow
         ' The current database is copied aside first and the OLD file is overwritten each time, so
         ' only the copy from the latest restore is kept.
         arquivoDestino = dirAtual & "\OLD" & strLivroCorrente
-        ' Firebird closes the book file before it is replaced.
-        FbConnection.ClearAllPools()
 
         Try
             ' If this copy fails, the routine stops before the current database is replaced. A

@@ -431,13 +431,13 @@ Partial Public Class frmMainFlow
         Dim stringSQLDelete As String
         Dim deleteCMD As FbCommand
 
-        stringSQLDelete = "DELETE * FROM " 'montar o texto do statement SQL, inferindo o número da versão do arquivo
+        stringSQLDelete = "DELETE FROM " 'montar o texto do statement SQL, inferindo o número da versão do arquivo
         stringSQLDelete = stringSQLDelete & strEntradaSaidaVersao
 
-        stringSQLDelete = stringSQLDelete & " WHERE IdSaldo=parIdSaldo"
+        stringSQLDelete = stringSQLDelete & " WHERE IdSaldo=@parIdSaldo"
         deleteCMD = New FbCommand(stringSQLDelete, myConexao)
         ' The Long id goes out as an Integer parameter, so it has to fit in 32 bits.
-        deleteCMD.Parameters.Add("parIdSaldo", FbDbType.Integer).Value = IdSaldoX
+        deleteCMD.Parameters.Add("@parIdSaldo", FbDbType.Integer).Value = IdSaldoX
 
         Try
             myConexao.Open()

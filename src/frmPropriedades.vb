@@ -39,8 +39,8 @@ Public Class frmPropriedades
                                "Lançamentos no ano: " & Convert.ToString(row(0)) & vbNewLine & _
                                "Total de entradas: " & Format(If(IsDBNull(row(1)), 0, row(1)), "###,###,##0.00") & vbNewLine & _
                                "Total de saídas: " & Format(If(IsDBNull(row(2)), 0, row(2)), "###,###,##0.00") & vbNewLine & _
-                               "Primeiro movimento: " & Format(row(3), "dd/MM/yyyy") & vbNewLine & _
-                               "Último movimento: " & Format(row(4), "dd/MM/yyyy")
+                               "Primeiro movimento: " & If(IsDBNull(row(3)), "", Format(row(3), "dd/MM/yyyy")) & vbNewLine & _
+                               "Último movimento: " & If(IsDBNull(row(4)), "", Format(row(4), "dd/MM/yyyy"))
     End Sub
 
     Private Sub btnFechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFechar.Click

@@ -21,11 +21,13 @@ Public Class frmRelatorio
     End Sub
 
     Private Sub tstImprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstImprimir.Click
-        If dSetRelatorio.Tables.Count <= 0 Or dSetTotais.Tables.Count <= 0 Then
+        If prvRelatorio.Document Is Nothing Then
             MsgBox("Escolha o mês e o relatório antes de imprimir.", MsgBoxStyle.Information, "Imprimir...")
             Exit Sub
         End If
         Try
+            'a visualização deixa no documento o seu controlador: imprimir vai para a impressora
+            prnDocumento.PrintController = New StandardPrintController
             prnDocumento.Print()
         Catch ex As Exception
             MsgBox("Não foi possível imprimir." & vbNewLine & "O sistema retornou: " & ex.Message, MsgBoxStyle.Information, "Imprimir...")
@@ -98,15 +100,21 @@ Public Class frmRelatorio
         Dim fonteTitulo As New Font("Arial", 12, FontStyle.Bold)
         Dim fonteNegrito As New Font("Arial", 9, FontStyle.Bold)
         Dim direita As New StringFormat With {.Alignment = StringAlignment.Far}
-        Dim m As Rectangle = e.MarginBounds
-        Dim altura As Single = fonte.GetHeight(e.Graphics) + 2
-        Dim xHistorico As Single = m.Left + 70
-        Dim larguraValor As Single = 90
+        Dim g As Graphics = e.Graphics
+        Dim k As Single = 1
+        If Not prnDocumento.PrintController.IsPreview Then
+            'na impressora o Mono só põe textos e linhas no mesmo lugar com medidas em pontos (1/72 pol.)
+            g.PageUnit = GraphicsUnit.Point
+            k = 0.72F
+        End If
+        Dim m As New RectangleF(e.MarginBounds.Left * k, e.MarginBounds.Top * k, e.MarginBounds.Width * k, e.MarginBounds.Height * k)
+        Dim altura As Single = fonte.GetHeight(g) + 2
+        Dim xHistorico As Single = m.Left + 90 * k
+        Dim larguraValor As Single = 90 * k
         Dim xSaldo As Single = m.Right - larguraValor
         Dim xSaida As Single = xSaldo - larguraValor
         Dim xEntrada As Single = xSaida - larguraValor
         Dim y As Single = m.Top
-        Dim g As Graphics = e.Graphics
         Dim totais As DataRow = dSetTotais.Tables(0).Rows(0)
         Dim linhas As DataRowCollection = dSetRelatorio.Tables(0).Rows
 

@@ -33,6 +33,7 @@ Partial Class frmSerial
         Me.txtSerial.Location = New System.Drawing.Point(12, 12)
         Me.txtSerial.Multiline = True
         Me.txtSerial.ReadOnly = True
+        Me.txtSerial.TabStop = False
         Me.txtSerial.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtSerial.Size = New System.Drawing.Size(436, 190)
         Me.txtSerial.Text = "COMO OBTER O SERIAL" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Sem serial o LivroCaixaME funciona em Teste." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Para obter o serial, entre em contato com o suporte (menu Ajuda/Contato, suporte) e informe o nome do Proprietário/Usuário que será licenciado." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Recebido o serial, use o menu Serial/Entrada do Serial."

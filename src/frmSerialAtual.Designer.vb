@@ -69,8 +69,8 @@ Partial Class frmSerialAtual
         'lblAviso
         '
         Me.lblAviso.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblAviso.Location = New System.Drawing.Point(12, 164)
-        Me.lblAviso.Size = New System.Drawing.Size(330, 18)
+        Me.lblAviso.Location = New System.Drawing.Point(12, 136)
+        Me.lblAviso.Size = New System.Drawing.Size(436, 18)
         Me.lblAviso.Text = "Programa em Teste. Veja o menu Serial/Obter Serial."
         Me.lblAviso.ForeColor = System.Drawing.Color.Maroon
         Me.lblAviso.Visible = False
@@ -80,7 +80,7 @@ Partial Class frmSerialAtual
         'btnOk
         '
         Me.btnOk.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnOk.Location = New System.Drawing.Point(354, 158)
+        Me.btnOk.Location = New System.Drawing.Point(354, 170)
         Me.btnOk.Size = New System.Drawing.Size(94, 28)
         Me.btnOk.Text = "&OK"
         Me.btnOk.UseVisualStyleBackColor = True
@@ -91,7 +91,7 @@ Partial Class frmSerialAtual
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(460, 200)
+        Me.ClientSize = New System.Drawing.Size(460, 210)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.lblSerial)
         Me.Controls.Add(Me.Label2)

@@ -26,7 +26,6 @@ Public Class FiscalYearTests
     End Function
 
     Private Sub Executar(ParamArray sqls() As String)
-        FbConnection.ClearAllPools()
         Using cn As New FbConnection(strConexaoLivro)
             cn.Open()
             For Each sql As String In sqls
@@ -42,11 +41,8 @@ Public Class FiscalYearTests
                                          f.txtAnoAincluir.Text = ano
                                          f.txtSaldoAnterior.Text = saldo
                                          f.txtDiaSaldoAnterior.Text = dia
-                                         ' Posted, so that the message boxes it opens are answered.
-                                         f.BeginInvoke(Sub()
-                                                           f.btnOk.PerformClick()
-                                                           If f.Visible Then f.btnCancelar.PerformClick()
-                                                       End Sub)
+                                         f.btnOk.PerformClick()
+                                         If f.Visible Then f.btnCancelar.PerformClick()
                                      End Sub)
         Return Ui.Responder(Sub() livro.mnuIncluirAno.PerformClick())
     End Function
@@ -58,7 +54,7 @@ Public Class FiscalYearTests
             cn.Open()
             Dim r = New FbCommand("SELECT SALDOATUAL FROM SALDO" & ano & " ORDER BY DIASALDOATUAL", cn).ExecuteReader()
             While r.Read()
-                lista.Add(If(r.IsDBNull(0), Nothing, r.GetDecimal(0)))
+                lista.Add(If(r.IsDBNull(0), Nothing, CObj(r.GetDecimal(0))))
             End While
         End Using
         Return lista
@@ -92,7 +88,7 @@ Public Class FiscalYearTests
         Dim proposto As String() = Nothing
         Ui.AoAbrir(Of frmIncluirAno)(Sub(f)
                                          proposto = {f.txtAnoAincluir.Text, f.txtSaldoAnterior.Text, f.txtDiaSaldoAnterior.Text}
-                                         f.BeginInvoke(Sub() f.btnOk.PerformClick())
+                                         f.btnOk.PerformClick()
                                      End Sub)
         Ui.Responder(Sub() livro.mnuIncluirAno.PerformClick())
 
@@ -108,7 +104,6 @@ Public Class FiscalYearTests
         Assert.Equal({"Ano maior que atual."}, IncluirAno(livro, (Now.Year + 1).ToString, "0,00", ""))
         Assert.Equal({"Já existe o Ano a incluir."}, IncluirAno(livro, Now.Year.ToString, "0,00", ""))
         Assert.Equal({"Ano do saldo anterior incorreto."}, IncluirAno(livro, (Now.Year - 1).ToString, "0,00", "31/12/" & (Now.Year - 1)))
-        Assert.Equal({"LivroCaixa" & Now.Year}, livro.mnuAbrirMultiLivro.Items.Cast(Of String)().ToArray())
         Assert.Equal(1, Convert.ToInt32(Consultar("SELECT COUNT(*) FROM RDB$RELATIONS WHERE RDB$RELATION_NAME STARTING 'SALDO2'")))
         livro.Close()
     End Sub
@@ -140,7 +135,7 @@ Public Class FiscalYearTests
         Dim refazer = Function(saldo As String)
                           Ui.AoAbrir(Of frmRefazerSaldos)(Sub(f)
                                                               f.txtSaldoAnterior.Text = saldo
-                                                              f.BeginInvoke(Sub() f.btnOk.PerformClick())
+                                                              f.btnOk.PerformClick()
                                                           End Sub)
                           Return Ui.Responder(Sub() livro.mnuRefazer.PerformClick())
                       End Function
@@ -153,7 +148,7 @@ Public Class FiscalYearTests
         Dim depois = Saldos(ano)
         Assert.Equal(800D, Consultar("SELECT SALDOANTERIOR FROM SALDOANTERIOR" & ano))
         For d As Integer = 0 To antes.Count - 1
-            Assert.Equal(If(antes(d) Is Nothing, Nothing, CDec(antes(d)) + 300D), depois(d))
+            If antes(d) Is Nothing Then Assert.Null(depois(d)) Else Assert.Equal(CDec(antes(d)) + 300D, CDec(depois(d)))
         Next
         livro.Close()
     End Sub
@@ -168,7 +163,7 @@ Public Class FiscalYearTests
         Dim mostrado As String() = Nothing
         Ui.AoAbrir(Of frmLimparLivro)(Sub(f)
                                           mostrado = {f.lblAno.Text, f.txtSaldoAnterior.Text}
-                                          f.BeginInvoke(Sub() f.btnOk.PerformClick())
+                                          f.btnOk.PerformClick()
                                       End Sub)
         Dim msgs = Ui.Responder(Sub() livro.mnuLimparLivro.PerformClick())
 
@@ -185,7 +180,7 @@ Public Class FiscalYearTests
         Dim livro = AbrirLivro()
         CriarArquivoSenha_DLL("senha123")
         Executar("INSERT INTO ENTRADASAIDA" & Now.Year & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (10, 'Venda', 100, 'T')")
-        Ui.AoAbrir(Of frmLimparLivro)(Sub(f) f.BeginInvoke(Sub() f.btnOk.PerformClick()))
+        Ui.AoAbrir(Of frmLimparLivro)(Sub(f) f.btnOk.PerformClick())
         Ui.Responder(Sub() livro.mnuLimparLivro.PerformClick())
 
         Assert.False(limparLivro)

@@ -27,6 +27,11 @@ Public Class PeopleReceiptTests
         End Using
     End Function
 
+    ''' <summary>A click on a control that has no PerformClick (a PictureBox).</summary>
+    Private Sub Clicar(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Makes row linha of the grid the current one, as a click does.</summary>
     Private Sub Escolher(grid As DataGridView, linha As Integer)
         grid.CurrentCell = Nothing
@@ -50,6 +55,15 @@ Public Class PeopleReceiptTests
         cliqueGridLivro = True
         Ui.Responder(Sub() livro.dGridLivro.CurrentCell = livro.dGridLivro.Rows(dia).Cells("DiaSaldoAtual"))
         livro.tabES.SelectedIndex = 0
+        If livro.cmbHistoricoE.Items.Count = 0 Then
+            Ui.AoAbrir(Of frmHistorico2)(Sub(h)
+                                             h.txtNomeHistorico.Text = "Venda"
+                                             h.btnSalvarHistorico.PerformClick()
+                                         End Sub)
+            ' frmHistorico2 checks names against dSetHistorico, which still holds an earlier test's install.
+            dSetHistorico.Clear()
+            Ui.Responder(Sub() Clicar(livro.picIncluirHistoricoE))
+        End If
         livro.cmbPessoaE.SelectedIndex = pessoa
         livro.cmbHistoricoE.Text = "Venda"
         livro.txtValorE.Text = valor
@@ -79,8 +93,7 @@ Public Class PeopleReceiptTests
                                      p.txtCpfCnpj.Text = "123.456.789-09"
                                      p.btnSalvar.PerformClick()
                                  End Sub)
-        Dim clicar = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Assert.Contains("Cliente gravado com sucesso!", Ui.Responder(Sub() clicar.Invoke(livro.picPessoaE, {EventArgs.Empty})))
+        Assert.Contains("Cliente gravado com sucesso!", Ui.Responder(Sub() Clicar(livro.picPessoaE)))
 
         Assert.True(inserir)
         Assert.False(excluir)
@@ -130,6 +143,7 @@ Public Class PeopleReceiptTests
         Dim livro = AbrirLivro()
         Cadastrar(livro, "Maria Silva", "123.456.789-09")
         Lancar(livro, 0, 0, "1.250,50")
+        livro.tabES.SelectedIndex = 0
         livro.dGridEntrada.Rows(0).Selected = True
 
         Dim texto = Recibo(Sub() livro.btnRecibo.PerformClick())

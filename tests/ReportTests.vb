@@ -8,6 +8,8 @@ Public Class ReportTests
     ''' <summary>A fresh install with the company "Padaria", its ledger open.</summary>
     Private Function AbrirLivro() As frmMainFlow
         Ui.NovaInstalacao()
+        ' A new start of the program has no descriptions in memory (frmHistorico2 checks duplicates there).
+        dSetHistorico.Tables.Clear()
         Dim m As New frmMainMulti
         Ui.Responder(Sub() m.Show())
         m.btnNovaEmpresa.PerformClick()
@@ -148,19 +150,29 @@ Public Class ReportTests
         livro.Close()
     End Sub
 
-    <Fact>
-    Public Sub Propriedades_do_livro_aberto()
-        Dim livro = LivroComLancamentos()
-
+    ''' <summary>The text of frmPropriedades as the toolbar's Propriedades opens it.</summary>
+    Private Function Propriedades(livro As frmMainFlow) As String
         livro.tstPropriedade.PerformClick()
         Dim p = Application.OpenForms.OfType(Of frmPropriedades)().Single()
-
-        Assert.Contains("Empresa: Padaria", p.lblPropriedades.Text)
-        Assert.Contains("Anos fiscais no livro: " & Now.Year, p.lblPropriedades.Text)
-        Assert.Contains("Lançamentos no ano: 3", p.lblPropriedades.Text)
-        Assert.Contains("Total de entradas: 250,00", p.lblPropriedades.Text)
-        Assert.Contains("Último movimento: 20/01/" & Now.Year, p.lblPropriedades.Text)
+        Dim texto As String = p.lblPropriedades.Text
         p.Close()
+        Return texto
+    End Function
+
+    <Fact>
+    Public Sub Propriedades_do_livro_aberto_com_e_sem_lancamentos()
+        Dim livro = AbrirLivro()
+        Dim texto = Propriedades(livro)
+        Assert.Contains("Empresa: Padaria", texto)
+        Assert.Contains("Anos fiscais no livro: " & Now.Year, texto)
+        Assert.Contains("Lançamentos no ano: 0", texto)
+
+        IncluirHistorico(livro, "Venda", True)
+        Lancar(livro, 1, 5, True, "Venda", "150,00")
+        texto = Propriedades(livro)
+        Assert.Contains("Lançamentos no ano: 1", texto)
+        Assert.Contains("Total de entradas: 150,00", texto)
+        Assert.Contains("Último movimento: 05/01/" & Now.Year, texto)
         livro.Close()
     End Sub
 
@@ -181,6 +193,14 @@ Public Class ReportTests
         Dim clicar = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
         Ui.Responder(Sub() clicar.Invoke(livro.picIncluirHistoricoE, {EventArgs.Empty}))
         Assert.Equal("Aluguel", livro.cmbHistoricoE.Text)
+
+        ' A description deleted in the Histórico window (menu Cadastrar) can be added again.
+        livro.mnuHistorico.PerformClick()
+        Dim h = Application.OpenForms.OfType(Of frmHistorico2)().Single()
+        h.dGridHistorico.CurrentCell = h.dGridHistorico.Rows(1).Cells(2)
+        Assert.Contains("EXCLUÍDO histórico selecionado!", Ui.Responder(Sub() h.btnExcluirHistorico.PerformClick()))
+        h.Close()
+        Assert.Contains("Histórico gravado com sucesso!", IncluirHistorico(livro, "Venda", True))
         livro.Close()
     End Sub
 
