@@ -64,9 +64,12 @@ Public Class frmRecibo
         Return texto
     End Function
 
+    ''' <summary>
+    ''' The name, and the CPF/CNPJ when it has digits (an empty masked box leaves only its dots and dashes).
+    ''' </summary>
     Private Function NomeCpf(ByVal nome As Object, ByVal cpf As Object) As String
         NomeCpf = Trim(Convert.ToString(nome))
-        If Trim(Convert.ToString(cpf)) <> String.Empty Then NomeCpf &= ", CPF/CNPJ " & Trim(Convert.ToString(cpf))
+        If Convert.ToString(cpf).Any(AddressOf Char.IsDigit) Then NomeCpf &= ", CPF/CNPJ " & Trim(Convert.ToString(cpf))
     End Function
 
     Private Sub btnSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSair.Click
@@ -94,6 +97,8 @@ Public Class frmRecibo
     Private Function NovoDocumentoRecibo() As PrintDocument
         Dim prnRecibo As New PrintDocument
         prnRecibo.DocumentName = "Recibo"
+        ' Prints without the "Printing" status window.
+        prnRecibo.PrintController = New StandardPrintController
         If PrinterSettings.InstalledPrinters.Cast(Of String)().Contains(prnPrinter) Then prnRecibo.PrinterSettings.PrinterName = prnPrinter
         ' PaperSize takes hundredths of an inch; the length is that of an A4 page.
         prnRecibo.DefaultPageSettings.PaperSize = New PaperSize("Recibo", Convert.ToInt32(prnLarguraPapel / 25.4 * 100), 1169)

@@ -99,7 +99,7 @@ Public Class LedgerTests
         Assert.Equal("50,00", livro.lblTotalSaida.Text)
         Assert.True(livro.btnAtualizarLC.Enabled)
         Assert.Equal(0, CInt(Executar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
-        livro.Dispose()
+        Ui.Responder(Sub() livro.Dispose())
     End Sub
 
     <Fact>

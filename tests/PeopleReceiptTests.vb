@@ -65,7 +65,6 @@ Public Class PeopleReceiptTests
             Ui.Responder(Sub() Clicar(livro.picIncluirHistoricoE))
         End If
         livro.cmbPessoaE.SelectedIndex = pessoa
-        livro.cmbHistoricoE.Text = "Venda"
         livro.txtValorE.Text = valor
         Ui.Responder(Sub() livro.btnSalvarE.PerformClick())
         Ui.Responder(Sub() livro.btnAtualizarLC.PerformClick())

@@ -73,6 +73,10 @@ Public Module Ui
         Finally
             relogio.Stop()
             relogio.Dispose()
+            ' Mono's finalizer crashes on a closed dialog that was never disposed, at the runner's exit.
+            For Each f As Form In vistos.Keys
+                If Not f.Visible Then GC.SuppressFinalize(f)
+            Next
             preencher.Clear()
         End Try
         Return textos
