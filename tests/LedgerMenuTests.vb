@@ -69,7 +69,7 @@ Public Class LedgerMenuTests
     ''' </summary>
     <Fact>
     Public Sub Copia_de_seguranca_restaurada_devolve_o_lancamento()
-        Dim copia As String = Path.Combine(Application.StartupPath, "backup", "copia.fdb")
+        Dim copia As String = Path.Combine(Application.StartupPath, "Backup", "copia.fdb")
         Dim valor As String = "SELECT VALORES FROM ENTRADASAIDA" & Now.Year
         If Environment.GetEnvironmentVariable("LCME_RESTAURAR") IsNot Nothing Then
             Dim livroRestaurar = AbrirLivro(False)
