@@ -165,8 +165,9 @@ Public Class LedgerTests
         NovaEmpresa()
         Dim livro = AbrirLivro()
         Dia(livro, 2)
-        Assert.Equal({"O Valor não foi aceito."}, Lancar(livro, True, "0,00"))
         Assert.Equal({"O Valor não foi aceito."}, Lancar(livro, True, ""))
+        Assert.Equal({"O Valor não foi aceito."}, Lancar(livro, True, "0,00"))
+        livro.tabES.SelectedTab = livro.tabSaida
         livro.cmbHistoricoS.SelectedIndex = -1
         livro.txtValorS.Text = "10,00"
         Assert.Equal({"Preencher histórico."}, Ui.Responder(Sub() livro.btnSalvarS.PerformClick()))
