@@ -1423,8 +1423,6 @@ Partial Public Class frmMainFlow
         objAdaptador.InsertCommand = New FbCommand( _
                                     strInsert_EntradaSaida, myConexao)
 
-        ' The name differs from @parIdSaldo in the INSERT text, but the value still binds because
-        ' OLE DB matches parameters by position. It must stay the first parameter added.
         objAdaptador.InsertCommand.Parameters.Add("@parIdSaldo", _
         FbDbType.Numeric).Value = intIdLivro
 

@@ -61,6 +61,12 @@ Public Class LedgerTests
         Return Ui.Responder(Sub() livro.btnAtualizarLC.PerformClick())
     End Function
 
+    ''' <summary>Closes the ledger, leaving without saving if frmMsgSaveLivro asks.</summary>
+    Private Sub Fechar(livro As frmMainFlow)
+        Ui.AoAbrir(Of frmMsgSaveLivro)(Sub(d) d.btnContinuar.PerformClick())
+        Ui.Responder(Sub() livro.Close())
+    End Sub
+
     Private Function Celula(livro As frmMainFlow, dia As Integer, coluna As Integer) As String
         Return Convert.ToString(livro.dGridLivro.Rows(dia - 1).Cells(coluna).FormattedValue)
     End Function
@@ -99,12 +105,11 @@ Public Class LedgerTests
         Assert.Equal("50,00", livro.lblTotalSaida.Text)
         Assert.True(livro.btnAtualizarLC.Enabled)
         Assert.Equal(0, CInt(Executar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
-        Ui.Responder(Sub() livro.Dispose())
+        Fechar(livro)
     End Sub
 
     <Fact>
     Public Sub Atualizar_grava_as_entradas_e_saidas_e_o_saldo_do_dia()
-        Console.WriteLine("ok")
         NovaEmpresa()
         Dim livro = AbrirLivro()
         Dia(livro, 2)
@@ -116,7 +121,7 @@ Public Class LedgerTests
         Assert.Equal(100D, Executar("SELECT SALDOATUAL FROM SALDO" & ano & " WHERE DIASALDOATUAL = '" & ano & "-01-02'"))
         Assert.Equal("Movimento diário", Executar("SELECT HISTORICO FROM SALDO" & ano & " WHERE DIASALDOATUAL = '" & ano & "-01-02'"))
         Assert.Equal({"150,00", "50,00", "100,00"}, {Celula(livro, 2, 3), Celula(livro, 2, 4), Celula(livro, 2, 5)})
-        livro.Dispose()
+        Fechar(livro)
     End Sub
 
     <Fact>
@@ -137,7 +142,7 @@ Public Class LedgerTests
         Assert.Equal(2, livro.cmbMes.SelectedIndex)
         Assert.Equal("03/01/" & ano, livro.lblDiaSAnterior.Text)
         Assert.Equal("180,00", livro.lblSaldoMensalAnterior.Text)
-        livro.Dispose()
+        Fechar(livro)
     End Sub
 
     <Fact>
@@ -149,7 +154,7 @@ Public Class LedgerTests
         Dia(livro, 5)
         Lancar(livro, True, "42,50")
         Atualizar(livro)
-        livro.Close()
+        Fechar(livro)
 
         livro = AbrirLivro()
         Assert.Equal(2, livro.cmbMes.SelectedIndex)
@@ -157,7 +162,7 @@ Public Class LedgerTests
         Dia(livro, 5)
         Assert.Equal("Venda", Trim(livro.dGridEntrada.Rows(0).Cells("HistoricoES").Value))
         Assert.Equal("42,50", livro.lblTotalEntrada.Text)
-        livro.Dispose()
+        Fechar(livro)
     End Sub
 
     <Fact>
@@ -172,7 +177,7 @@ Public Class LedgerTests
         livro.txtValorS.Text = "10,00"
         Assert.Equal({"Preencher histórico."}, Ui.Responder(Sub() livro.btnSalvarS.PerformClick()))
         Assert.Equal(0, livro.dGridEntrada.Rows.Count + livro.dGridSaida.Rows.Count)
-        livro.Dispose()
+        Fechar(livro)
     End Sub
 
     <Fact>
@@ -199,7 +204,7 @@ Public Class LedgerTests
         Assert.Equal("Entradas e saídas excluídas. Livro Caixa atualizado!", textos.Last())
         Assert.Equal(0, CInt(Executar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
         Assert.Equal("", Celula(livro, 2, 5))
-        livro.Dispose()
+        Fechar(livro)
     End Sub
 
     <Fact>
@@ -226,7 +231,7 @@ Public Class LedgerTests
         Lancar(livro, True, "10,00")
         Atualizar(livro)
         Assert.Equal("31", File.ReadAllLines(valrenia)(1))
-        livro.Dispose()
+        Fechar(livro)
 
         ' One save past cliquesPermitidos, written as AddClique_ValreniaDll writes it (hex of each digit).
         Dim passado As String = String.Concat(Convert.ToString(cliquesPermitidos + 1).Select(Function(c) Hex(Asc(c))))
@@ -236,7 +241,7 @@ Public Class LedgerTests
         Lancar(livro, True, "20,00")
         Assert.Equal({MsgCorrompido}, Atualizar(livro))
         Assert.Equal(10D, Executar("SELECT SUM(VALORES) FROM ENTRADASAIDA" & ano))
-        livro.Dispose()
+        Fechar(livro)
     End Sub
 
 End Class
