@@ -55,10 +55,35 @@ Public Class frmHistorico2
 
     End Sub
 
+    ''' <summary>
+    ''' Refills dSetHistorico with the históricos of both kinds, which the code and description
+    ''' checks read.
+    ''' </summary>
+    Private Sub PreencherNovamente_dSetHistorico()
+        If dSetHistorico.Tables.Count > 0 Then dSetHistorico.Tables.Clear()
+        Try
+            myConexao.Open()
+            Dim strSQL As String = String.Empty
+            ' Orders rows by kind and then by description ignoring case.
+            strSQL = "SELECT * FROM Historico ORDER BY ESHistorico, UPPER(nomeHistorico)"
+            Dim cmd As New FirebirdSql.Data.FirebirdClient.FbCommand(strSQL, myConexao)
+            ModuloLivro.objAdaptador.SelectCommand = cmd
+            ModuloLivro.objAdaptador.Fill(ModuloLivro.dSetHistorico, "historico")
+
+        Catch ex As Exception
+        Finally
+            myConexao.Close()
+        End Try
+    End Sub
+
     Private Sub frmHistorico2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' -1 marks "no record selected", which is the state that makes save perform an INSERT.
         ModuloLivro.intIdHistorico = -1
         Me.formLoading = True
+
+        ' dSetHistorico, que as verificações de código e descrição leem, preenchido como após salvar.
+        ModuloLivro.myConexao.ConnectionString = ModuloLivro.strConexaoMain
+        PreencherNovamente_dSetHistorico()
 
         If rdEntrada.Checked Then
             dGridHistorico.DataSource = ModuloLivro.dSetHistoricoE.Tables(0)
@@ -330,20 +355,7 @@ End Sub
 
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
         '   ====> D S E T    P R E E N C H E R
-        If dSetHistorico.Tables.Count > 0 Then dSetHistorico.Tables.Clear()
-        Try
-            myConexao.Open()
-            Dim strSQL As String = String.Empty
-            ' Orders rows by kind and then by description ignoring case.
-            strSQL = "SELECT * FROM Historico ORDER BY ESHistorico, UPPER(nomeHistorico)"
-            Dim cmd As New FirebirdSql.Data.FirebirdClient.FbCommand(strSQL, myConexao)
-            ModuloLivro.objAdaptador.SelectCommand = cmd
-            ModuloLivro.objAdaptador.Fill(ModuloLivro.dSetHistorico, "historico")
-
-        Catch ex As Exception
-        Finally
-            myConexao.Close()
-        End Try
+        PreencherNovamente_dSetHistorico()
         '   ====> D S E T    P R E E N C H I D O !
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
         Preencher_dSetHistorico()
@@ -465,19 +477,7 @@ End Sub
             'PREENCHER NOVAMENTE O DATASET DE HISTORICO
             '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
             '   ====> D S E T    P R E E N C H E R
-            If dSetHistorico.Tables.Count > 0 Then dSetHistorico.Tables.Clear()
-            Try
-                myConexao.Open()
-                Dim strSQL As String = String.Empty
-                strSQL = "SELECT * FROM Historico ORDER BY ESHistorico, UPPER(nomeHistorico)"
-                Dim cmd As New FirebirdSql.Data.FirebirdClient.FbCommand(strSQL, myConexao)
-                ModuloLivro.objAdaptador.SelectCommand = cmd
-                ModuloLivro.objAdaptador.Fill(ModuloLivro.dSetHistorico, "historico")
-
-            Catch ex As Exception
-            Finally
-                myConexao.Close()
-            End Try
+            PreencherNovamente_dSetHistorico()
             '   ====> D S E T    P R E E N C H I D O !
             '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
             '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++

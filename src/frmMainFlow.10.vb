@@ -217,6 +217,7 @@ Partial Public Class frmMainFlow
         ' order.
         PreencherGridLivro_com_dSetLivroMes()
         FormatarSaldoEm_dGridLivro()
+        TotalizarGridLivro()
 
         '(2.2) Achar e mostrar o Saldo Anterior, para calc do Sald Total:
         '(0) funcao GetSaldoAnterior calcula e preenche: dteAnterior, decSaldoAnterior 

@@ -56,9 +56,9 @@ Partial Public Class frmMainFlow
     End Sub
 
     ''' <summary>
-    ''' Drops the EntradaSaida, Saldo and SaldoAnterior tables of a past fiscal year. Only years
-    ''' strictly before the current calendar year are accepted; the current year or a later one
-    ''' returns silently and deletes nothing.
+    ''' Purges every livro row of a past fiscal year. Only years strictly before the current
+    ''' calendar year are accepted; the current year or a later one returns silently and deletes
+    ''' nothing.
     ''' </summary>
     Private Sub ExcluirAnoFiscal(ByVal anoExcluir As Integer)
 
@@ -80,10 +80,12 @@ Partial Public Class frmMainFlow
             'a intenção de deletar todas as tabelas Saldo, mas se quando necessário, teremos esta rotina
             Dim strSQL As String
 
-            ' The year's entries and balances are its own tables: dropping them removes the year.
-            strSQL = "DROP TABLE EntradaSaida" & anoExcluir
+            strSQL = "DELETE * FROM livro WHERE DatePart('yyyy',[dia])=parAno"
 
-            Dim myCmd As New FbCommand(strSQL, myConexao)
+            Dim myCmd As New FbCommand(strSQL, myConexao) 'usar em parâmetro
+
+            ' The year is bound as a parameter, not concatenated into the SQL text.
+            myCmd.Parameters.Add("parAno", FbDbType.Integer).Value = anoExcluir
 
             Try
                 myConexao.Open()
@@ -101,8 +103,6 @@ Partial Public Class frmMainFlow
                 myConexao.Close()
 
             End Try
-            If ApagarTableSaldo(anoExcluir) = False Then Exit Sub
-            ExcluirTable("SaldoAnterior" & anoExcluir)
         End If
     End Sub
 
@@ -156,14 +156,6 @@ Partial Public Class frmMainFlow
     Private Sub mnuEmpresa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEmpresa.Click
         ' As empresas são editadas na janela inicial: fecha o livro e volta a ela, com a empresa aberta selecionada.
         Me.Close()
-    End Sub
-
-    Private Sub RedeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RedeToolStripMenuItem.Click
-        If (versaoClient) Then
-            frmRede_Cliente.Show()
-        Else
-            frmRede.Show()
-        End If
     End Sub
 
 #End Region

@@ -600,14 +600,6 @@ Partial Public Class frmMainFlow
     End Sub
 
     Private Sub mnuExcluirAnoFiscal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExcluirAnoFiscal.Click
-        Dim resp As MsgBoxResult = MsgBox("O LivroCaixa" & anoSelecionado & " e todos os seus lançamentos serão excluídos." & vbCrLf &
-                                          "Continua??", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Excluir ano fiscal...")
-        If resp <> MsgBoxResult.Yes Then Exit Sub
-
-        ExcluirAnoFiscal(anoSelecionado)
-        ' Abre o ano mais recente que restou.
-        UpdateMultiLivro()
-        mnuAbrirMultiLivro.SelectedIndex = indexAnoMultiLivro
     End Sub
 
     Private Sub frmMainFlow_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged

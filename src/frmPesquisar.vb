@@ -13,7 +13,7 @@ Public Class frmPesquisar
             txtHistorico.Focus()
             Exit Sub
         End If
-        Pesquisar(" WHERE UPPER(E.HistoricoES || ' ' || COALESCE(E.HistoricoComplementar, '')) LIKE UPPER(@Valor)", "%" & Trim(txtHistorico.Text) & "%")
+        Pesquisar(" WHERE UPPER(E.HistoricoES || ' ' || COALESCE(E.HistoricoComplementar, '')) LIKE UPPER(@Valor)", FbDbType.VarChar, "%" & Trim(txtHistorico.Text) & "%")
     End Sub
 
     Private Sub btnPesquisarValor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPesquisarValor.Click
@@ -24,10 +24,10 @@ Public Class frmPesquisar
             txtValor.Focus()
             Exit Sub
         End If
-        Pesquisar(" WHERE E.ValorES = @Valor", valor)
+        Pesquisar(" WHERE E.ValorES = @Valor", FbDbType.Decimal, valor)
     End Sub
 
-    Private Sub Pesquisar(ByVal strWhere As String, ByVal valor As Object)
+    Private Sub Pesquisar(ByVal strWhere As String, ByVal tipo As FbDbType, ByVal valor As Object)
         If dSetPesquisa.Tables.Count > 0 Then dSetPesquisa.Tables.Clear()
         myConexao.ConnectionString = strConexaoLivro
         Dim strSQL As String = "SELECT S.DiaSaldoAtual, E.HistoricoES, E.HistoricoComplementar," & _
@@ -35,7 +35,7 @@ Public Class frmPesquisar
                                strEntradaSaidaVersao & " E JOIN " & strSaldoVersao & " S ON S.IdSaldo = E.IdSaldo" & _
                                strWhere & " ORDER BY S.DiaSaldoAtual, E.IdES"
         Dim cmd As New FbCommand(strSQL, myConexao)
-        cmd.Parameters.AddWithValue("@Valor", valor)
+        cmd.Parameters.Add("@Valor", tipo).Value = valor
         Try
             myConexao.Open()
             objAdaptador.SelectCommand = cmd

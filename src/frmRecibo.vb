@@ -69,7 +69,7 @@ Public Class frmRecibo
     ''' </summary>
     Private Function NomeCpf(ByVal nome As Object, ByVal cpf As Object) As String
         NomeCpf = Trim(Convert.ToString(nome))
-        If Convert.ToString(cpf).Any(AddressOf Char.IsDigit) Then NomeCpf &= ", CPF/CNPJ " & Trim(Convert.ToString(cpf))
+        If Convert.ToString(cpf) Like "*#*" Then NomeCpf &= ", CPF/CNPJ " & Trim(Convert.ToString(cpf))
     End Function
 
     Private Sub btnSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSair.Click
@@ -99,7 +99,9 @@ Public Class frmRecibo
         prnRecibo.DocumentName = "Recibo"
         ' Prints without the "Printing" status window.
         prnRecibo.PrintController = New StandardPrintController
-        If PrinterSettings.InstalledPrinters.Cast(Of String)().Contains(prnPrinter) Then prnRecibo.PrinterSettings.PrinterName = prnPrinter
+        For Each impressora As String In PrinterSettings.InstalledPrinters
+            If impressora = prnPrinter Then prnRecibo.PrinterSettings.PrinterName = prnPrinter
+        Next
         ' PaperSize takes hundredths of an inch; the length is that of an A4 page.
         prnRecibo.DefaultPageSettings.PaperSize = New PaperSize("Recibo", Convert.ToInt32(prnLarguraPapel / 25.4 * 100), 1169)
         prnRecibo.DefaultPageSettings.Margins = New Margins(12, 12, 12, 12)

@@ -49,7 +49,7 @@ Public Class frmRelatorio
             strSQL += strSaldoVersao & " S JOIN " & strEntradaSaidaVersao & " E ON E.IdSaldo = S.IdSaldo"
             strSQL += " WHERE EXTRACT(MONTH FROM S.DiaSaldoAtual) = @Mes ORDER BY S.DiaSaldoAtual, E.IdES"
             Dim cmd As New FbCommand(strSQL, myConexao)
-            cmd.Parameters.AddWithValue("@Mes", mes)
+            cmd.Parameters.Add("@Mes", FbDbType.Integer).Value = mes
             objAdaptador.SelectCommand = cmd
             objAdaptador.Fill(dSetRelatorio, "relatorio")
 
@@ -57,7 +57,7 @@ Public Class frmRelatorio
             strSQL = "SELECT FIRST 1 SaldoAtual FROM " & strSaldoVersao
             strSQL += " WHERE DiaSaldoAtual < @Dia AND SaldoAtual IS NOT NULL ORDER BY DiaSaldoAtual DESC"
             cmd = New FbCommand(strSQL, myConexao)
-            cmd.Parameters.AddWithValue("@Dia", New DateTime(ano, mes, 1))
+            cmd.Parameters.Add("@Dia", FbDbType.Date).Value = New DateTime(ano, mes, 1)
             Dim saldo As Object = cmd.ExecuteScalar()
             If saldo Is Nothing Then
                 cmd = New FbCommand("SELECT FIRST 1 SaldoAnterior FROM " & strSaldoAnteriorVersao, myConexao)

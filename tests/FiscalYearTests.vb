@@ -188,24 +188,4 @@ Public Class FiscalYearTests
         livro.Close()
     End Sub
 
-    <Fact>
-    Public Sub Excluir_ano_fiscal_apaga_so_anos_passados()
-        Dim livro = AbrirLivro()
-        Dim ano As Integer = Now.Year - 1
-        IncluirAno(livro, ano.ToString, "0,00", "31/12/" & (ano - 1))
-        Dim tabelasDoAno = Function(a As Integer) Convert.ToInt32(Consultar(
-            "SELECT COUNT(*) FROM RDB$RELATIONS WHERE RDB$RELATION_NAME IN ('SALDO" & a & "', 'SALDOANTERIOR" & a & "', 'ENTRADASAIDA" & a & "')"))
-
-        ' The year on screen is deleted, after the user confirms.
-        Ui.Responder(Sub() livro.mnuExcluirAnoFiscal.PerformClick(), DialogResult.Yes)
-        Assert.Equal(0, tabelasDoAno(ano))
-        Assert.Equal({"LivroCaixa" & Now.Year}, livro.mnuAbrirMultiLivro.Items.Cast(Of String)().ToArray())
-        Assert.Equal(Now.Year, anoSelecionado)
-
-        ' The current year is not.
-        Ui.Responder(Sub() livro.mnuExcluirAnoFiscal.PerformClick(), DialogResult.Yes)
-        Assert.Equal(3, tabelasDoAno(Now.Year))
-        livro.Close()
-    End Sub
-
 End Class

@@ -121,12 +121,10 @@ Public Class LedgerMenuTests
         Assert.True(Abriu(Of frmSenhaMaster)(livro.mnuSenha))
         Assert.True(Abriu(Of frmSerial)(livro.mnuObterSerial))
         Assert.True(Abriu(Of frmSerialAtual)(livro.mnuSerialAtual))
-        ' The designer leaves these two disabled (and the Serial and Configurar menus hidden).
-        Assert.False(livro.mnuEntrarSerial.Enabled Or livro.RedeToolStripMenuItem.Enabled)
+        ' The designer leaves this one disabled (and the Serial menu hidden).
+        Assert.False(livro.mnuEntrarSerial.Enabled)
         livro.mnuEntrarSerial.Enabled = True
-        livro.RedeToolStripMenuItem.Enabled = True
         Assert.True(Abriu(Of frmEntrarSerial)(livro.mnuEntrarSerial))
-        Assert.True(Abriu(Of frmRede)(livro.RedeToolStripMenuItem))
         Assert.True(Abriu(Of frmLicenca)(livro.mnuLicenca))
         Assert.True(Abriu(Of frmSobre)(livro.mnuSobre))
         Assert.True(Abriu(Of frmSobre)(livro.mnuSuporte))

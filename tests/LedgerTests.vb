@@ -121,6 +121,7 @@ Public Class LedgerTests
         Assert.Equal(100D, Executar("SELECT SALDOATUAL FROM SALDO" & ano & " WHERE DIASALDOATUAL = '" & ano & "-01-02'"))
         Assert.Equal("Movimento diário", Executar("SELECT HISTORICO FROM SALDO" & ano & " WHERE DIASALDOATUAL = '" & ano & "-01-02'"))
         Assert.Equal({"150,00", "50,00", "100,00"}, {Celula(livro, 2, 3), Celula(livro, 2, 4), Celula(livro, 2, 5)})
+        Assert.Equal({"150,00", "50,00"}, {livro.lblTotalE.Text, livro.lblTotalS.Text})
         Fechar(livro)
     End Sub
 
@@ -142,6 +143,7 @@ Public Class LedgerTests
         Assert.Equal(2, livro.cmbMes.SelectedIndex)
         Assert.Equal("03/01/" & ano, livro.lblDiaSAnterior.Text)
         Assert.Equal("180,00", livro.lblSaldoMensalAnterior.Text)
+        Assert.Equal({"0,00", "0,00"}, {livro.lblTotalE.Text, livro.lblTotalS.Text})
         Fechar(livro)
     End Sub
 

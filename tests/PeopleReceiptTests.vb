@@ -60,8 +60,6 @@ Public Class PeopleReceiptTests
                                              h.txtNomeHistorico.Text = "Venda"
                                              h.btnSalvarHistorico.PerformClick()
                                          End Sub)
-            ' frmHistorico2 checks names against dSetHistorico, which still holds an earlier test's install.
-            dSetHistorico.Clear()
             Ui.Responder(Sub() Clicar(livro.picIncluirHistoricoE))
         End If
         livro.cmbPessoaE.SelectedIndex = pessoa

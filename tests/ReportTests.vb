@@ -27,6 +27,8 @@ Public Class ReportTests
         Ui.AoAbrir(Of frmHistorico2)(Sub(h)
                                          h.txtNomeHistorico.Text = nome
                                          h.btnSalvarHistorico.PerformClick()
+                                         ' A refused description leaves the window open: the user closes it.
+                                         If Not h.IsDisposed Then h.Close()
                                      End Sub)
         Dim clicar = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
         Dim botao As PictureBox = If(entrada, livro.picIncluirHistoricoE, livro.picIncluirHistoricoS)
@@ -179,7 +181,13 @@ Public Class ReportTests
     <Fact>
     Public Sub Historico_incluido_no_lancamento_aparece_no_combo()
         Dim livro = AbrirLivro()
-        IncluirHistorico(livro, "Venda", True)
+        Using cn As New FbConnection(strConexaoMain)
+            cn.Open()
+            Dim cmd As New FbCommand("INSERT INTO HISTORICO (NOMEHISTORICO, ESHISTORICO) VALUES ('Venda', 'T')", cn)
+            cmd.ExecuteNonQuery()
+        End Using
+        ' Venda, already in Cadastrar › Históricos, is refused on the window's first save.
+        Assert.Contains("Já existe um histórico de ENTRADA com a MESMA DESCRIÇÃO.", IncluirHistorico(livro, "Venda", True))
 
         Assert.Contains("Histórico gravado com sucesso!", IncluirHistorico(livro, "Aluguel", True))
         Assert.Equal("Aluguel", livro.cmbHistoricoE.Text)
