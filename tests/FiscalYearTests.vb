@@ -1,39 +1,7 @@
 Imports FirebirdSql.Data.FirebirdClient
 
-''' <summary>The ledger's fiscal years (Livro menu): add, switch, redo the balances, clear, delete.</summary>
+''' <summary>The ledger's fiscal years (Livro menu): add, switch, redo the balances, clear.</summary>
 Public Class FiscalYearTests
-
-    ''' <summary>A fresh install with the company "Padaria", its ledger (this year) open.</summary>
-    Private Function AbrirLivro() As frmMainFlow
-        Ui.NovaInstalacao()
-        Dim m As New frmMainMulti
-        Ui.Responder(Sub() m.Show())
-        m.btnNovaEmpresa.PerformClick()
-        m.txtNomeEmpresa.Text = "Padaria"
-        Ui.Responder(Sub() m.btnSalvarEmpresa.PerformClick())
-        ' As btnAbrirLivro does, but not modal: the test goes on while the ledger is open.
-        ConfigurarConexaoLivro_Embedded(intIdEmpresa)
-        Dim livro As New frmMainFlow
-        Ui.Responder(Sub() livro.Show())
-        Return livro
-    End Function
-
-    Private Function Consultar(sql As String) As Object
-        Using cn As New FbConnection(strConexaoLivro)
-            cn.Open()
-            Return New FbCommand(sql, cn).ExecuteScalar()
-        End Using
-    End Function
-
-    Private Sub Executar(ParamArray sqls() As String)
-        Using cn As New FbConnection(strConexaoLivro)
-            cn.Open()
-            For Each sql As String In sqls
-                Dim cmd As New FbCommand(sql, cn)
-                cmd.ExecuteNonQuery()
-            Next
-        End Using
-    End Sub
 
     ''' <summary>Livro/Incluir Ano Fiscal, typing year, opening balance and its day; returns the messages.</summary>
     Private Function IncluirAno(livro As frmMainFlow, ano As String, saldo As String, dia As String) As List(Of String)
@@ -62,7 +30,7 @@ Public Class FiscalYearTests
 
     <Fact>
     Public Sub Incluir_ano_cria_as_tabelas_com_o_saldo_anterior_informado()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Dim ano As Integer = Now.Year - 1
         IncluirAno(livro, ano.ToString, "1.000,00", "31/12/" & (ano - 1))
 
@@ -78,11 +46,11 @@ Public Class FiscalYearTests
 
     <Fact>
     Public Sub Incluir_o_ano_seguinte_propoe_o_saldo_final_do_ultimo_ano()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Dim ano As Integer = Now.Year - 1
         IncluirAno(livro, ano.ToString, "1.000,00", "31/12/" & (ano - 1))
         ' A book last kept in the year before: its last balance is on 30/06.
-        Executar("UPDATE SALDO" & ano & " SET SALDOATUAL = 1500 WHERE DIASALDOATUAL = '" & ano & "-06-30'",
+        Executar(strConexaoLivro, "UPDATE SALDO" & ano & " SET SALDOATUAL = 1500 WHERE DIASALDOATUAL = '" & ano & "-06-30'",
                  "DROP TABLE ENTRADASAIDA" & Now.Year, "DROP TABLE SALDO" & Now.Year, "DROP TABLE SALDOANTERIOR" & Now.Year)
 
         Dim proposto As String() = Nothing
@@ -100,7 +68,7 @@ Public Class FiscalYearTests
 
     <Fact>
     Public Sub Ano_invalido_e_recusado()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Assert.Equal({"Ano maior que atual."}, IncluirAno(livro, (Now.Year + 1).ToString, "0,00", ""))
         Assert.Equal({"Já existe o Ano a incluir."}, IncluirAno(livro, Now.Year.ToString, "0,00", ""))
         Assert.Equal({"Ano do saldo anterior incorreto."}, IncluirAno(livro, (Now.Year - 1).ToString, "0,00", "31/12/" & (Now.Year - 1)))
@@ -110,7 +78,7 @@ Public Class FiscalYearTests
 
     <Fact>
     Public Sub Trocar_de_ano_mostra_o_livro_do_ano_escolhido()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Dim ano As Integer = Now.Year - 1
         IncluirAno(livro, ano.ToString, "0,00", "31/12/" & (ano - 1))
 
@@ -127,10 +95,10 @@ Public Class FiscalYearTests
 
     <Fact>
     Public Sub Refazer_saldos_desloca_cada_dia_pela_diferenca_do_saldo_anterior()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Dim ano As Integer = Now.Year
         ' An income on day 10 and an expense on day 40.
-        Executar("INSERT INTO ENTRADASAIDA" & ano & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (10, 'Venda', 100, 'T')",
+        Executar(strConexaoLivro, "INSERT INTO ENTRADASAIDA" & ano & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (10, 'Venda', 100, 'T')",
                  "INSERT INTO ENTRADASAIDA" & ano & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (40, 'Compra', 30, 'F')")
         Dim refazer = Function(saldo As String)
                           Ui.AoAbrir(Of frmRefazerSaldos)(Sub(f)
@@ -155,9 +123,9 @@ Public Class FiscalYearTests
 
     <Fact>
     Public Sub Limpar_livro_apaga_lancamentos_e_saldos_do_ano()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Dim ano As Integer = Now.Year
-        Executar("UPDATE SALDOANTERIOR" & ano & " SET SALDOANTERIOR = 250",
+        Executar(strConexaoLivro, "UPDATE SALDOANTERIOR" & ano & " SET SALDOANTERIOR = 250",
                  "INSERT INTO ENTRADASAIDA" & ano & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (10, 'Venda', 100, 'T')",
                  "UPDATE SALDO" & ano & " SET SALDOATUAL = 350, HISTORICO = 'Movimento diário' WHERE IDSALDO >= 10")
         Dim mostrado As String() = Nothing
@@ -177,9 +145,9 @@ Public Class FiscalYearTests
 
     <Fact>
     Public Sub Limpar_livro_sem_a_senha_nao_apaga()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         CriarArquivoSenha_DLL("senha123")
-        Executar("INSERT INTO ENTRADASAIDA" & Now.Year & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (10, 'Venda', 100, 'T')")
+        Executar(strConexaoLivro, "INSERT INTO ENTRADASAIDA" & Now.Year & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (10, 'Venda', 100, 'T')")
         Ui.AoAbrir(Of frmLimparLivro)(Sub(f) f.btnOk.PerformClick())
         Ui.Responder(Sub() livro.mnuLimparLivro.PerformClick())
 

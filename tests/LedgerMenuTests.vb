@@ -1,28 +1,21 @@
 Imports System.Diagnostics
 Imports System.IO
-Imports FirebirdSql.Data.FirebirdClient
 
-''' <summary>The ledger's other menus: backup and restore, password, serial, company, network, help.</summary>
+''' <summary>The ledger's other menus: backup and restore, password, serial, company, help.</summary>
 Public Class LedgerMenuTests
 
     Private inicio As frmMainMulti
 
     ''' <summary>The ledger of the company "Padaria" open; nova: from a fresh install, else as the program left it.</summary>
     Private Function AbrirLivro(nova As Boolean) As frmMainFlow
-        If nova Then Ui.NovaInstalacao()
-        inicio = New frmMainMulti
-        Ui.AoAbrir(Of frmSenhaCheck)(AddressOf DigitarSenha)
-        Ui.Responder(Sub() inicio.Show())
         If nova Then
-            inicio.btnNovaEmpresa.PerformClick()
-            inicio.txtNomeEmpresa.Text = "Padaria"
-            Ui.Responder(Sub() inicio.btnSalvarEmpresa.PerformClick())
+            inicio = Ui.NovaEmpresa()
+        Else
+            inicio = New frmMainMulti
+            Ui.AoAbrir(Of frmSenhaCheck)(AddressOf DigitarSenha)
+            Ui.Responder(Sub() inicio.Show())
         End If
-        ' As btnAbrirLivro does, but not modal: the test goes on while the ledger is open.
-        ConfigurarConexaoLivro_Embedded(intIdEmpresa)
-        Dim livro As New frmMainFlow
-        Ui.Responder(Sub() livro.Show())
-        Return livro
+        Return Ui.AbrirLivro()
     End Function
 
     Private Sub DigitarSenha(f As frmSenhaCheck)
@@ -40,28 +33,6 @@ Public Class LedgerMenuTests
             End Sub
         GetType(Ui).GetMethod("AoAbrir").MakeGenericMethod(janela).Invoke(Nothing, {acao})
     End Sub
-
-    Private Function Consultar(sql As String) As Object
-        Using cn As New FbConnection(strConexaoLivro)
-            cn.Open()
-            Return New FbCommand(sql, cn).ExecuteScalar()
-        End Using
-    End Function
-
-    ''' <summary>Clicks the menu; True when a window of type T opened (it is closed again).</summary>
-    Private Function Abriu(Of T As Form)(menu As ToolStripMenuItem) As Boolean
-        Dim aberto As Boolean
-        Ui.AoAbrir(Of T)(Sub(j)
-                             aberto = True
-                             j.Close()
-                         End Sub)
-        Ui.Responder(Sub() menu.PerformClick())
-        For Each j As T In Application.OpenForms.OfType(Of T)().ToList()
-            aberto = True
-            j.Close()
-        Next
-        Return aberto
-    End Function
 
     ''' <summary>
     ''' The restore ends the program (End), so it runs in a process of its own: this test started again
@@ -86,19 +57,11 @@ Public Class LedgerMenuTests
                                           f.btnOk.PerformClick()
                                       End Sub)
         Ui.Responder(Sub() livro.mnuSenha.PerformClick())
-        Using cn As New FbConnection(strConexaoLivro)
-            cn.Open()
-            Dim cmd As New FbCommand("INSERT INTO ENTRADASAIDA" & Now.Year & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (10, 'Venda', 100, 'T')", cn)
-            cmd.ExecuteNonQuery()
-        End Using
+        Executar(strConexaoLivro, "INSERT INTO ENTRADASAIDA" & Now.Year & " (IDSALDO, HISTORICOES, VALORES, ES) VALUES (10, 'Venda', 100, 'T')")
 
         EscolherArquivo(copia)
         Assert.Contains("Banco de dados copiado com sucesso!", Ui.Responder(Sub() livro.mnuCopiarBD.PerformClick()))
-        Using cn As New FbConnection(strConexaoLivro)
-            cn.Open()
-            Dim cmd As New FbCommand("UPDATE ENTRADASAIDA" & Now.Year & " SET VALORES = 999", cn)
-            cmd.ExecuteNonQuery()
-        End Using
+        Executar(strConexaoLivro, "UPDATE ENTRADASAIDA" & Now.Year & " SET VALORES = 999")
         livro.Close()
         inicio.Close()
 

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports FirebirdSql.Data.FirebirdClient
 
 ''' <summary>The ledger (frmMainFlow) from a fresh install: opened from the start window, a day's entries and
 ''' expenses, written with Atualizar, balances carried forward, and the trial's count of saves.</summary>
@@ -10,31 +9,11 @@ Public Class LedgerTests
 
     ''' <summary>A fresh install with the company "Padaria" and the descriptions Venda (entry) and Compra (expense).</summary>
     Private Function NovaEmpresa() As frmMainMulti
-        Ui.NovaInstalacao()
-        Dim m As New frmMainMulti
-        Ui.Responder(Sub() m.Show())
-        m.btnNovaEmpresa.PerformClick()
-        m.txtNomeEmpresa.Text = "Padaria"
-        Ui.Responder(Sub() m.btnSalvarEmpresa.PerformClick())
-        Executar("INSERT INTO HISTORICO (NOMEHISTORICO, ESHISTORICO) VALUES ('Venda', 'T')", strConexaoMain)
-        Executar("INSERT INTO HISTORICO (NOMEHISTORICO, ESHISTORICO) VALUES ('Compra', 'F')", strConexaoMain)
+        Dim m = Ui.NovaEmpresa()
+        Executar(strConexaoMain, "INSERT INTO HISTORICO (NOMEHISTORICO, ESHISTORICO) VALUES ('Venda', 'T')",
+                 "INSERT INTO HISTORICO (NOMEHISTORICO, ESHISTORICO) VALUES ('Compra', 'F')")
         ConfigurarConexaoLivro_Embedded(intIdEmpresa)
         Return m
-    End Function
-
-    ''' <summary>As btnAbrirLivro does, but not modal: the test goes on while the ledger is open.</summary>
-    Private Function AbrirLivro() As frmMainFlow
-        ConfigurarConexaoLivro_Embedded(intIdEmpresa)
-        Dim livro As New frmMainFlow
-        Ui.Responder(Sub() livro.Show())
-        Return livro
-    End Function
-
-    Private Function Executar(sql As String, Optional conexao As String = Nothing) As Object
-        Using cn As New FbConnection(If(conexao, strConexaoLivro))
-            cn.Open()
-            Return New FbCommand(sql, cn).ExecuteScalar()
-        End Using
     End Function
 
     ''' <summary>Clicks day n of the month shown, as the user does.</summary>
@@ -74,7 +53,7 @@ Public Class LedgerTests
     <Fact>
     Public Sub Abrir_Livro_abre_no_mes_com_movimento_e_a_janela_inicial_volta()
         Dim m = NovaEmpresa()
-        Executar("INSERT INTO ENTRADASAIDA" & ano & " (IDSALDO, HISTORICOES, VALORES, ES) SELECT IDSALDO, 'Venda', 10, 'T' FROM SALDO" & ano &
+        Executar(strConexaoLivro, "INSERT INTO ENTRADASAIDA" & ano & " (IDSALDO, HISTORICOES, VALORES, ES) SELECT IDSALDO, 'Venda', 10, 'T' FROM SALDO" & ano &
                  " WHERE DIASALDOATUAL = '" & ano & "-03-10'")
         Dim mes As Integer, empresa As String = Nothing, inicioVisivel As Boolean = True
         Ui.AoAbrir(Of frmMainFlow)(Sub(l)
@@ -104,7 +83,7 @@ Public Class LedgerTests
         Assert.Equal("230,00", livro.lblTotalEntrada.Text)
         Assert.Equal("50,00", livro.lblTotalSaida.Text)
         Assert.True(livro.btnAtualizarLC.Enabled)
-        Assert.Equal(0, CInt(Executar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
+        Assert.Equal(0, CInt(Consultar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
         Fechar(livro)
     End Sub
 
@@ -116,10 +95,10 @@ Public Class LedgerTests
         Lancar(livro, True, "150,00")
         Lancar(livro, False, "50,00")
         Assert.Equal({MsgAtualizado}, Atualizar(livro))
-        Assert.Equal(150D, Executar("SELECT SUM(VALORES) FROM ENTRADASAIDA" & ano & " WHERE ES = 'T'"))
-        Assert.Equal(50D, Executar("SELECT SUM(VALORES) FROM ENTRADASAIDA" & ano & " WHERE ES = 'F'"))
-        Assert.Equal(100D, Executar("SELECT SALDOATUAL FROM SALDO" & ano & " WHERE DIASALDOATUAL = '" & ano & "-01-02'"))
-        Assert.Equal("Movimento diário", Executar("SELECT HISTORICO FROM SALDO" & ano & " WHERE DIASALDOATUAL = '" & ano & "-01-02'"))
+        Assert.Equal(150D, Consultar("SELECT SUM(VALORES) FROM ENTRADASAIDA" & ano & " WHERE ES = 'T'"))
+        Assert.Equal(50D, Consultar("SELECT SUM(VALORES) FROM ENTRADASAIDA" & ano & " WHERE ES = 'F'"))
+        Assert.Equal(100D, Consultar("SELECT SALDOATUAL FROM SALDO" & ano & " WHERE DIASALDOATUAL = '" & ano & "-01-02'"))
+        Assert.Equal("Movimento diário", Consultar("SELECT HISTORICO FROM SALDO" & ano & " WHERE DIASALDOATUAL = '" & ano & "-01-02'"))
         Assert.Equal({"150,00", "50,00", "100,00"}, {Celula(livro, 2, 3), Celula(livro, 2, 4), Celula(livro, 2, 5)})
         Assert.Equal({"150,00", "50,00"}, {livro.lblTotalE.Text, livro.lblTotalS.Text})
         Fechar(livro)
@@ -138,8 +117,7 @@ Public Class LedgerTests
         Atualizar(livro)
         Assert.Equal({"100,00", "180,00"}, {Celula(livro, 2, 5), Celula(livro, 3, 5)})
 
-        Dim clicar = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Ui.Responder(Sub() clicar.Invoke(livro.picMesSeguinte, {EventArgs.Empty}))
+        Ui.Responder(Sub() Clicar(livro.picMesSeguinte))
         Assert.Equal(2, livro.cmbMes.SelectedIndex)
         Assert.Equal("03/01/" & ano, livro.lblDiaSAnterior.Text)
         Assert.Equal("180,00", livro.lblSaldoMensalAnterior.Text)
@@ -151,8 +129,7 @@ Public Class LedgerTests
     Public Sub Livro_reaberto_mostra_o_que_foi_gravado()
         NovaEmpresa()
         Dim livro = AbrirLivro()
-        Dim clicar = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Ui.Responder(Sub() clicar.Invoke(livro.picMesSeguinte, {EventArgs.Empty}))
+        Ui.Responder(Sub() Clicar(livro.picMesSeguinte))
         Dia(livro, 5)
         Lancar(livro, True, "42,50")
         Atualizar(livro)
@@ -199,12 +176,12 @@ Public Class LedgerTests
         livro.btnExcluirE.PerformClick()
         Assert.Equal("80,00", livro.lblTotalEntrada.Text)
         Atualizar(livro)
-        Assert.Equal(80D, Executar("SELECT SUM(VALORES) FROM ENTRADASAIDA" & ano))
+        Assert.Equal(80D, Consultar("SELECT SUM(VALORES) FROM ENTRADASAIDA" & ano))
         Assert.Equal("80,00", Celula(livro, 2, 5))
 
         Dim textos = Ui.Responder(Sub() livro.btnZerarLinha.PerformClick(), DialogResult.Yes)
         Assert.Equal("Entradas e saídas excluídas. Livro Caixa atualizado!", textos.Last())
-        Assert.Equal(0, CInt(Executar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
+        Assert.Equal(0, CInt(Consultar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
         Assert.Equal("", Celula(livro, 2, 5))
         Fechar(livro)
     End Sub
@@ -221,7 +198,7 @@ Public Class LedgerTests
         Ui.AoAbrir(Of frmMsgSaveLivro)(Sub(d) d.btnContinuar.PerformClick())
         Ui.Responder(Sub() livro.Close())
         Assert.False(livro.Visible)
-        Assert.Equal(0, CInt(Executar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
+        Assert.Equal(0, CInt(Consultar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
     End Sub
 
     <Fact>
@@ -242,7 +219,7 @@ Public Class LedgerTests
         Dia(livro, 3)
         Lancar(livro, True, "20,00")
         Assert.Equal({MsgCorrompido}, Atualizar(livro))
-        Assert.Equal(10D, Executar("SELECT SUM(VALORES) FROM ENTRADASAIDA" & ano))
+        Assert.Equal(10D, Consultar("SELECT SUM(VALORES) FROM ENTRADASAIDA" & ano))
         Fechar(livro)
     End Sub
 

@@ -1,36 +1,7 @@
 Imports System.Globalization
-Imports System.Reflection
-Imports FirebirdSql.Data.FirebirdClient
 
 ''' <summary>People (frmPessoa) and receipts (frmRecibo, frmRecibo2) in the ledger, from a fresh install.</summary>
 Public Class PeopleReceiptTests
-
-    ''' <summary>A fresh install with the company "Padaria", its ledger open.</summary>
-    Private Function AbrirLivro() As frmMainFlow
-        Ui.NovaInstalacao()
-        Dim m As New frmMainMulti
-        Ui.Responder(Sub() m.Show())
-        m.btnNovaEmpresa.PerformClick()
-        m.txtNomeEmpresa.Text = "Padaria"
-        Ui.Responder(Sub() m.btnSalvarEmpresa.PerformClick())
-        ' As btnAbrirLivro does, but not modal: the test goes on while the ledger is open.
-        ConfigurarConexaoLivro_Embedded(intIdEmpresa)
-        Dim livro As New frmMainFlow
-        Ui.Responder(Sub() livro.Show())
-        Return livro
-    End Function
-
-    Private Function Consultar(sql As String) As Object
-        Using cn As New FbConnection(strConexaoLivro)
-            cn.Open()
-            Return New FbCommand(sql, cn).ExecuteScalar()
-        End Using
-    End Function
-
-    ''' <summary>A click on a control that has no PerformClick (a PictureBox).</summary>
-    Private Sub Clicar(c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-    End Sub
 
     ''' <summary>Makes row linha of the grid the current one, as a click does.</summary>
     Private Sub Escolher(grid As DataGridView, linha As Integer)
@@ -81,7 +52,7 @@ Public Class PeopleReceiptTests
 
     <Fact>
     Public Sub Pessoa_incluida_pelo_lancamento_fica_selecionada()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Dim inserir, excluir As Boolean
         Ui.AoAbrir(Of frmPessoa)(Sub(p)
                                      inserir = p.lblInserir.Visible
@@ -103,7 +74,7 @@ Public Class PeopleReceiptTests
 
     <Fact>
     Public Sub Pessoa_sem_nome_ou_com_CPF_repetido_e_recusada()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Assert.Contains("Preencher o nome do cliente.", Cadastrar(livro, "  ", ""))
         Cadastrar(livro, "Maria Silva", "123.456.789-09")
         Assert.Contains("O CPF/CNPJ já está cadastrado, sob o nome: " & vbNewLine & "Maria Silva", Cadastrar(livro, "Maria S.", "123.456.789-09"))
@@ -113,7 +84,7 @@ Public Class PeopleReceiptTests
 
     <Fact>
     Public Sub Pessoa_de_um_lancamento_nao_e_excluida()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Cadastrar(livro, "Maria Silva", "")
         Cadastrar(livro, "Zeca", "")
         Lancar(livro, 0, 0, "10,00")
@@ -137,7 +108,7 @@ Public Class PeopleReceiptTests
 
     <Fact>
     Public Sub Recibo_do_dia_tem_nomes_valor_e_extenso()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Cadastrar(livro, "Maria Silva", "123.456.789-09")
         Lancar(livro, 0, 0, "1.250,50")
         livro.tabES.SelectedIndex = 0
@@ -154,7 +125,7 @@ Public Class PeopleReceiptTests
 
     <Fact>
     Public Sub Recibo_do_ano_soma_os_lancamentos_da_pessoa()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Cadastrar(livro, "Maria Silva", "")
         Cadastrar(livro, "Zeca", "")
         Lancar(livro, 0, 1, "100,00")

@@ -1,26 +1,6 @@
-Imports System.Reflection
-Imports FirebirdSql.Data.FirebirdClient
-
 ''' <summary>The ledger's reports (frmRelatorio), search (frmPesquisar), properties (frmPropriedades) and
 ''' standard descriptions (frmHistorico2 from the entry panels), from a fresh install.</summary>
 Public Class ReportTests
-
-    ''' <summary>A fresh install with the company "Padaria", its ledger open.</summary>
-    Private Function AbrirLivro() As frmMainFlow
-        Ui.NovaInstalacao()
-        ' A new start of the program has no descriptions in memory (frmHistorico2 checks duplicates there).
-        dSetHistorico.Tables.Clear()
-        Dim m As New frmMainMulti
-        Ui.Responder(Sub() m.Show())
-        m.btnNovaEmpresa.PerformClick()
-        m.txtNomeEmpresa.Text = "Padaria"
-        Ui.Responder(Sub() m.btnSalvarEmpresa.PerformClick())
-        ' As btnAbrirLivro does, but not modal: the test goes on while the ledger is open.
-        ConfigurarConexaoLivro_Embedded(intIdEmpresa)
-        Dim livro As New frmMainFlow
-        Ui.Responder(Sub() livro.Show())
-        Return livro
-    End Function
 
     ''' <summary>Adds a description with the button beside the entry (or expense) combo; returns the messages.</summary>
     Private Function IncluirHistorico(livro As frmMainFlow, nome As String, entrada As Boolean) As List(Of String)
@@ -30,9 +10,7 @@ Public Class ReportTests
                                          ' A refused description leaves the window open: the user closes it.
                                          If Not h.IsDisposed Then h.Close()
                                      End Sub)
-        Dim clicar = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Dim botao As PictureBox = If(entrada, livro.picIncluirHistoricoE, livro.picIncluirHistoricoS)
-        Return Ui.Responder(Sub() clicar.Invoke(botao, {EventArgs.Empty}))
+        Return Ui.Responder(Sub() Clicar(If(entrada, livro.picIncluirHistoricoE, livro.picIncluirHistoricoS)))
     End Function
 
     ''' <summary>In month mes of the ledger, on day dia, an entry (or expense) with the description and value, saved.</summary>
@@ -60,7 +38,7 @@ Public Class ReportTests
 
     ''' <summary>January: Venda 150,00 and Aluguel 40,00 on the 5th, Venda do balcão 100,00 on the 20th.</summary>
     Private Function LivroComLancamentos() As frmMainFlow
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         IncluirHistorico(livro, "Venda", True)
         IncluirHistorico(livro, "Aluguel", False)
         Lancar(livro, 1, 5, True, "Venda", "150,00")
@@ -163,7 +141,7 @@ Public Class ReportTests
 
     <Fact>
     Public Sub Propriedades_do_livro_aberto_com_e_sem_lancamentos()
-        Dim livro = AbrirLivro()
+        Dim livro = AbrirLivro(True)
         Dim texto = Propriedades(livro)
         Assert.Contains("Empresa: Padaria", texto)
         Assert.Contains("Anos fiscais no livro: " & Now.Year, texto)
@@ -180,12 +158,8 @@ Public Class ReportTests
 
     <Fact>
     Public Sub Historico_incluido_no_lancamento_aparece_no_combo()
-        Dim livro = AbrirLivro()
-        Using cn As New FbConnection(strConexaoMain)
-            cn.Open()
-            Dim cmd As New FbCommand("INSERT INTO HISTORICO (NOMEHISTORICO, ESHISTORICO) VALUES ('Venda', 'T')", cn)
-            cmd.ExecuteNonQuery()
-        End Using
+        Dim livro = AbrirLivro(True)
+        Executar(strConexaoMain, "INSERT INTO HISTORICO (NOMEHISTORICO, ESHISTORICO) VALUES ('Venda', 'T')")
         ' Venda, already in Cadastrar › Históricos, is refused on the window's first save.
         Assert.Contains("Já existe um histórico de ENTRADA com a MESMA DESCRIÇÃO.", IncluirHistorico(livro, "Venda", True))
 
@@ -193,13 +167,9 @@ Public Class ReportTests
         Assert.Equal("Aluguel", livro.cmbHistoricoE.Text)
         Assert.Equal({"Aluguel", "Venda"}, livro.cmbHistoricoE.Items.Cast(Of String)())
         Assert.Empty(livro.cmbHistoricoS.Items)
-        Using cn As New FbConnection(strConexaoMain)
-            cn.Open()
-            Assert.Equal("T", New FbCommand("SELECT ESHISTORICO FROM HISTORICO WHERE NOMEHISTORICO = 'Aluguel'", cn).ExecuteScalar())
-        End Using
+        Assert.Equal("T", Consultar("SELECT ESHISTORICO FROM HISTORICO WHERE NOMEHISTORICO = 'Aluguel'", strConexaoMain))
         ' Closing the window without saving leaves the combo as it was.
-        Dim clicar = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Ui.Responder(Sub() clicar.Invoke(livro.picIncluirHistoricoE, {EventArgs.Empty}))
+        Ui.Responder(Sub() Clicar(livro.picIncluirHistoricoE))
         Assert.Equal("Aluguel", livro.cmbHistoricoE.Text)
 
         ' A description deleted in the Histórico window (menu Cadastrar) can be added again.

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports FirebirdSql.Data.FirebirdClient
 
 ''' <summary>The start window (frmMainMulti) and its menus, driven as a user does from a fresh install.</summary>
 Public Class StartWindowTests
@@ -10,32 +9,10 @@ Public Class StartWindowTests
         Return f
     End Function
 
-    Private Function Consultar(sql As String, Optional conexao As String = Nothing) As Object
-        Using cn As New FbConnection(If(conexao, strConexaoMain))
-            cn.Open()
-            Return New FbCommand(sql, cn).ExecuteScalar()
-        End Using
-    End Function
-
     Private Function Incluir(f As frmMainMulti, nome As String) As List(Of String)
         f.btnNovaEmpresa.PerformClick()
         f.txtNomeEmpresa.Text = nome
         Return Ui.Responder(Sub() f.btnSalvarEmpresa.PerformClick())
-    End Function
-
-    ''' <summary>Clicks the menu; True when a window of type T opened (it is closed again).</summary>
-    Private Function Abriu(Of T As Form)(menu As ToolStripMenuItem) As Boolean
-        Dim aberto As Boolean
-        Ui.AoAbrir(Of T)(Sub(j)
-                             aberto = True
-                             j.Close()
-                         End Sub)
-        Ui.Responder(Sub() menu.PerformClick())
-        For Each j As T In Application.OpenForms.OfType(Of T)().ToList()
-            aberto = True
-            j.Close()
-        Next
-        Return aberto
     End Function
 
     <Fact>
@@ -61,13 +38,13 @@ Public Class StartWindowTests
 
         Assert.Equal("Padaria", f.cmbEmpresa.Text)
         Assert.True(f.rdCPF.Checked)
-        Assert.Equal("123.456.789-09", Consultar("SELECT CNPJ FROM EMPRESA"))
+        Assert.Equal("123.456.789-09", Consultar("SELECT CNPJ FROM EMPRESA", strConexaoMain))
         Assert.True(File.Exists(Path.Combine(Application.StartupPath, "DadosFB", intIdEmpresa & "livro.fdb")))
         ConfigurarConexaoLivro_Embedded(intIdEmpresa)
         Dim ano As Integer = Now.Year
-        Assert.Equal(If(ano Mod 4 = 0, 366, 365), CInt(Consultar("SELECT COUNT(*) FROM SALDO" & ano, strConexaoLivro)))
-        Assert.Equal(1, CInt(Consultar("SELECT COUNT(*) FROM SALDOANTERIOR" & ano, strConexaoLivro)))
-        Assert.Equal(0, CInt(Consultar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano, strConexaoLivro)))
+        Assert.Equal(If(ano Mod 4 = 0, 366, 365), CInt(Consultar("SELECT COUNT(*) FROM SALDO" & ano)))
+        Assert.Equal(1, CInt(Consultar("SELECT COUNT(*) FROM SALDOANTERIOR" & ano)))
+        Assert.Equal(0, CInt(Consultar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
         f.Close()
     End Sub
 
@@ -83,18 +60,18 @@ Public Class StartWindowTests
         f.txtNomeEmpresa.Text = "Padaria Central"
         f.txtEndEmpresa.Text = "Rua A, 1"
         Assert.Contains("Cadastro atualizado com sucesso!", Ui.Responder(Sub() f.btnSalvarEmpresa.PerformClick()))
-        Assert.Equal("Rua A, 1", Consultar("SELECT ENDEMPRESA FROM EMPRESA WHERE NOMEEMPRESA = 'Padaria Central'"))
+        Assert.Equal("Rua A, 1", Consultar("SELECT ENDEMPRESA FROM EMPRESA WHERE NOMEEMPRESA = 'Padaria Central'", strConexaoMain))
 
         f.cmbEmpresa.SelectedIndex = 0
         Dim livro As String = Path.Combine(Application.StartupPath, "DadosFB", intIdEmpresa & "livro.fdb")
         Ui.Responder(Sub() f.btnExcluirEmpresa.PerformClick(), DialogResult.Yes)
-        Assert.Equal(1, CInt(Consultar("SELECT COUNT(*) FROM EMPRESA")))
+        Assert.Equal(1, CInt(Consultar("SELECT COUNT(*) FROM EMPRESA", strConexaoMain)))
         Assert.False(File.Exists(livro))
         Assert.Equal("Padaria Central", f.cmbEmpresa.Text)
 
         'a última empresa não é excluída
         Assert.Empty(Ui.Responder(Sub() f.btnExcluirEmpresa.PerformClick(), DialogResult.Yes))
-        Assert.Equal(1, CInt(Consultar("SELECT COUNT(*) FROM EMPRESA")))
+        Assert.Equal(1, CInt(Consultar("SELECT COUNT(*) FROM EMPRESA", strConexaoMain)))
         f.Close()
     End Sub
 
@@ -107,7 +84,7 @@ Public Class StartWindowTests
         Assert.False(f.btnExcluirEmpresa.Visible)
         f.txtNomeEmpresa.Text = "   "
         Assert.Empty(Ui.Responder(Sub() f.btnSalvarEmpresa.PerformClick()))
-        Assert.Equal(0, CInt(Consultar("SELECT COUNT(*) FROM EMPRESA")))
+        Assert.Equal(0, CInt(Consultar("SELECT COUNT(*) FROM EMPRESA", strConexaoMain)))
 
         f.btnCancelarE.PerformClick()
         Assert.False(f.btnCancelarE.Visible)
@@ -226,7 +203,7 @@ Public Class StartWindowTests
                                            p.btnSalvar.PerformClick()
                                        End Sub)
         Assert.Contains("Cadastro atualizado com sucesso!", Ui.Responder(Sub() f.mnuProprietario.PerformClick()))
-        Assert.Equal("Maria Souza", Consultar("SELECT NOMEOWNER FROM OWNER"))
+        Assert.Equal("Maria Souza", Consultar("SELECT NOMEOWNER FROM OWNER", strConexaoMain))
         Assert.Equal("123.456.789-09", strCpfOwner)
         Assert.Equal("LivroCaixaME - em Teste", f.lblOwner.Text)
         f.Close()

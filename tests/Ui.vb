@@ -20,6 +20,8 @@ Public Module Ui
                 File.Delete(Path.Combine(pasta, nome))
             Next
         Next
+        ' A new start of the program has no descriptions in memory (frmHistorico2 checks duplicates there).
+        dSetHistorico.Tables.Clear()
         Dim dados As String = Path.Combine(Application.StartupPath, "DadosFB")
         If Directory.Exists(dados) Then Directory.Delete(dados, True)
         Directory.CreateDirectory(dados)
@@ -27,6 +29,67 @@ Public Module Ui
             File.Copy(arquivo, Path.Combine(dados, Path.GetFileName(arquivo)))
         Next
     End Sub
+
+    ''' <summary>A fresh install with the company "Padaria" saved in the start window, which is returned.</summary>
+    Public Function NovaEmpresa() As frmMainMulti
+        NovaInstalacao()
+        Dim m As New frmMainMulti
+        Responder(Sub() m.Show())
+        m.btnNovaEmpresa.PerformClick()
+        m.txtNomeEmpresa.Text = "Padaria"
+        Responder(Sub() m.btnSalvarEmpresa.PerformClick())
+        Return m
+    End Function
+
+    ''' <summary>
+    ''' The ledger of the company intIdEmpresa (of a new "Padaria" when novaEmpresa) open, as btnAbrirLivro
+    ''' opens it but not modal: the test goes on while the ledger is open.
+    ''' </summary>
+    Public Function AbrirLivro(Optional novaEmpresa As Boolean = False) As frmMainFlow
+        If novaEmpresa Then Ui.NovaEmpresa()
+        ConfigurarConexaoLivro_Embedded(intIdEmpresa)
+        Dim livro As New frmMainFlow
+        Responder(Sub() livro.Show())
+        Return livro
+    End Function
+
+    ''' <summary>The first value that sql returns, from the ledger's database or from conexao.</summary>
+    Public Function Consultar(sql As String, Optional conexao As String = Nothing) As Object
+        Using cn As New FbConnection(If(conexao, strConexaoLivro))
+            cn.Open()
+            Return New FbCommand(sql, cn).ExecuteScalar()
+        End Using
+    End Function
+
+    Public Sub Executar(conexao As String, ParamArray sqls() As String)
+        Using cn As New FbConnection(conexao)
+            cn.Open()
+            For Each sql As String In sqls
+                Dim cmd As New FbCommand(sql, cn)
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>A click on a control that has no PerformClick (a PictureBox).</summary>
+    Public Sub Clicar(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Clicks the menu; True when a window of type T opened (it is closed again).</summary>
+    Public Function Abriu(Of T As Form)(menu As ToolStripMenuItem) As Boolean
+        Dim aberto As Boolean
+        AoAbrir(Of T)(Sub(j)
+                          aberto = True
+                          j.Close()
+                      End Sub)
+        Responder(Sub() menu.PerformClick())
+        For Each j As T In Application.OpenForms.OfType(Of T)().ToList()
+            aberto = True
+            j.Close()
+        Next
+        Return aberto
+    End Function
 
     ''' <summary>What to do with a modal form of type T that opens during the next Responder.</summary>
     Public Sub AoAbrir(Of T As Form)(acao As Action(Of T))
