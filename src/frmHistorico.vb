@@ -357,7 +357,7 @@ Public Class frmHistorico
 
         ' OLE DB binds parameters by position, not by name, so the Add calls must follow the order
         ' of the placeholders in the SQL.
-        myCommand.Parameters.Add("parCodHistorico", OleDb.OleDbType.Integer).Value = 0
+        myCommand.Parameters.Add("parCodHistorico", OleDb.OleDbType.Integer).Value = CInt(Val(txtCodHistorico.Text))
         ' Size 25 matches MaxLength of txtHistorico. The untrimmed text is saved, while the
         ' duplicate check compares trimmed text.
         myCommand.Parameters.Add("parNomeHistorico", OleDb.OleDbType.VarChar, 25).Value = txtHistorico.Text
@@ -409,8 +409,8 @@ Public Class frmHistorico
 
         Dim myCommand As New OleDb.OleDbCommand(sSQL, myConexao)
 
-        ' CodHistorico is written as 0 here and on update.
-        myCommand.Parameters.Add("parCodHistorico", OleDb.OleDbType.Integer).Value = 0
+        ' CodHistorico takes the typed code, or 0 when the box is empty, here and on update.
+        myCommand.Parameters.Add("parCodHistorico", OleDb.OleDbType.Integer).Value = CInt(Val(txtCodHistorico.Text))
         myCommand.Parameters.Add("parNomeHistorico", OleDb.OleDbType.VarChar, 25).Value = txtHistorico.Text
         myCommand.Parameters.Add("parESHistorico", OleDb.OleDbType.Boolean).Value = ESHist
 
@@ -496,7 +496,9 @@ Public Class frmHistorico
 
         ' The Novo handler clears the edit fields and the selection; PerformClick raises it only
         ' while the button is enabled.
+        Dim lIdSalvo As Long = Me.intIdHistorico
         btnNovoHistorico.PerformClick()
+        Me.intIdHistorico = lIdSalvo
 
         'alinha o cursor no historico que foi gravado.
         If Me.intIdHistorico >= 0 Then
@@ -507,6 +509,12 @@ Public Class frmHistorico
                     dGridHistorico.CurrentCell = dGridHistorico.Rows(i).Cells(2)
                     dGridHistorico.Rows(i).Selected = True
                     Me.txtHistorico.Text = Convert.ToString(dGridHistorico.Rows(i).Cells(2).Value)
+                    Me.txtCodHistorico.Text = Convert.ToString(dGridHistorico.Rows(i).Cells(1).Value)
+                    If Convert.ToBoolean(dGridHistorico.Rows(i).Cells(3).Value) = True Then
+                        rdEntrada.Checked = True
+                    Else
+                        rdSaida.Checked = True
+                    End If
                     Exit For
                 End If
             Next
