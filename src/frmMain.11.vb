@@ -34,6 +34,7 @@ Partial Public Class frmMain
         ' frmSenhaCheck reports its result through arrSenha. Only element 1 decides: any value
         ' other than 1 ends the routine before any database change.
         x.ShowDialog()
+        x.Dispose()
         Dim senhaDia, senhaMes, senhaAno, senhaBoaAte As Integer
         senhaDia = Convert.ToInt32(arrSenha.GetValue(0))
         senhaMes = Convert.ToInt32(arrSenha.GetValue(1))
@@ -101,7 +102,7 @@ Partial Public Class frmMain
         'Criando o "command" e os "parâmetros"
         Dim cmdDeleteEntrdaSaida As New OleDbCommand(strDeleteEntrdaSaida, myConexao)
         ' This delete is reached only after the livro UPDATE changed at least one row. Any
-        ' exception here is caught without a message, and the recalculation below still runs.
+        ' exception here shows a message and ends the routine before the recalculation below.
         cmdDeleteEntrdaSaida.Parameters.Add("parIdLivro", OleDbType.Integer).Value = intIdLivro
 
         'Deleta da tabela "entradasaida".
@@ -111,6 +112,10 @@ Partial Public Class frmMain
             rowsaffectedminhaEntradaSaida = cmdDeleteEntrdaSaida.ExecuteNonQuery()
 
         Catch x2 As Exception
+            MsgBox("ERRO - entradas e saídas NÃO foram excluídas." & vbCrLf & _
+                   "Tente novamente após reiniciar o aplicativo. O sistema retornou: -ZerarLinha:" & vbCrLf & x2.Message, _
+                   MsgBoxStyle.Information, "ERRO no banco de dados...")
+            Exit Sub
         Finally
             myConexao.Close()
         End Try
@@ -245,7 +250,10 @@ Partial Public Class frmMain
         ' Deletion comes first so the recalculation sees the day without its entries.
         ExcluirES_from_EntradaSaida(intIdLivro)
 
-        RecalcularTodosSaldos()
+        If Not RecalcularTodosSaldos() Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         Me.Cursor = Cursors.WaitCursor
         UpdateSaldo_com_dSetSaldo()
@@ -330,6 +338,10 @@ Partial Public Class frmMain
             rowsaffectedminhaEntradaSaida = cmdDeleteEntrdaSaida.ExecuteNonQuery()
 
         Catch x1 As Exception
+            MsgBox("ERRO - entradas e saídas NÃO foram excluídas." & vbCrLf & _
+                   "Tente novamente após reiniciar o aplicativo. O sistema retornou: -ZerarLinha:" & vbCrLf & x1.Message, _
+                   MsgBoxStyle.Information, "ERRO no banco de dados...")
+            Exit Sub
         Finally
             myConexao.Close()
         End Try
@@ -376,7 +388,7 @@ Partial Public Class frmMain
                 Exit For
             End If
         Next
-        If diaMovimento = unaData Then
+        If diaMovimento = unaData AndAlso contaLinhaPreencher < totalLinhasLivro Then
             dSetLivro.Tables(0).Rows(contaLinhaPreencher).Item(5) = DBNull.Value
         End If
         If diaMovimento <> unaData Then
@@ -507,6 +519,9 @@ Partial Public Class frmMain
             rowsaffectedminhaEntradaSaida = cmdDeleteEntrdaSaida.ExecuteNonQuery()
 
         Catch x As Exception
+            MsgBox("ERRO - entradas e saídas NÃO foram excluídas." & vbCrLf & _
+                   "Tente novamente após reiniciar o aplicativo. O sistema retornou: -ZerarLinha:" & vbCrLf & x.Message, _
+                   MsgBoxStyle.Information, "ERRO no banco de dados...")
         Finally
             myConexao.Close()
         End Try
