@@ -592,7 +592,7 @@ ParabensVoceAcertouTambemOUltimoAno:
             myCmd.Parameters.Add("parSaldo", OleDbType.Double).Value = DBNull.Value
             decSaldo = Decimal.One
         Else
-            myCmd.Parameters.Add("parHistorico", OleDbType.Char, 1).Value = Trim(txtHistoricoLivro.Text)
+            myCmd.Parameters.Add("parHistorico", OleDbType.Char).Value = Trim(txtHistoricoLivro.Text)
 
             If decEntrada = Decimal.Zero Then
                 myCmd.Parameters.Add("parEntrada", OleDbType.Double).Value = DBNull.Value
