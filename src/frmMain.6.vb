@@ -165,8 +165,8 @@ Partial Public Class frmMain
         Dim strDiaMovimentoInicial As String = diaInicial & "/" & mesInicial & "/" & anoInicial
         Dim strDiaMovimentoFinal As String = diaFinal & "/" & mesFinal & "/" & anoFinal
 
-        Dim diaMovimentoInicial As Date = System.DateTime.Parse(strDiaMovimentoInicial)
-        Dim diaMovimentoFinal As Date = System.DateTime.Parse(strDiaMovimentoFinal)
+        Dim diaMovimentoInicial As Date = If(diaInicial = Nothing Or mesInicial = Nothing Or anoInicial = Nothing, Now, System.DateTime.Parse(strDiaMovimentoInicial))
+        Dim diaMovimentoFinal As Date = If(diaFinal = Nothing Or mesFinal = Nothing Or anoFinal = Nothing, Now, System.DateTime.Parse(strDiaMovimentoFinal))
 
         Dim Entrada As Double 'decimal
         Dim Saida As Double 'decimal
