@@ -281,7 +281,7 @@ Partial Public Class frmMain
                     End If
                 End If
             End If
-            strTableSaldo = "Saldo" + Convert.ToString(yyyy - 1)
+            strTableSaldo = "Saldo" + Convert.ToString(yyyy - (intCountSaldos - lngSaldo))
         Next
         Return True
     End Function
@@ -317,10 +317,7 @@ Partial Public Class frmMain
             End If
         Next
         Dim intFoundSaldo As Boolean = False
-        ' These locals hide the fields saldoFound and diaFound, so the values set below stay
-        ' inside this function.
-        Dim diaFound As String = String.Empty
-        Dim saldoFound As Decimal
+        ' The values set below go to the fields saldoFound and diaFound.
         Dim dSaldo As Decimal
         ' If the day was not found above, the For left index equal to row, so this search starts
         ' at the last row and covers the whole table; if it was found, the search starts at the
@@ -373,7 +370,7 @@ Partial Public Class frmMain
         Else 'achou o saldo e o dia
 
         End If
-
+        Return True
     End Function
 
     Public Function GetSaldoAnterior(ByVal dia As String) As Boolean
@@ -431,6 +428,11 @@ Partial Public Class frmMain
         For index = 0 To row - 1
             dteDiaDataView = Convert.ToDateTime(ModuloLivro.dSetLivro.Tables(0).Rows(index).Item(1))
             If dteDiaDataView = diaDada Then
+                If index = 0 Then
+                    ModuloLivro.dteDiaAnterior = Convert.ToDateTime(dSetSaldoAnterior.Tables(0).Rows(0)(1))
+                    ModuloLivro.decSaldoAnterior = Convert.ToDecimal(dSetSaldoAnterior.Tables(0).Rows(0)(2))
+                    Return True
+                End If
                 ModuloLivro.dteDiaAnterior = Convert.ToDateTime(ModuloLivro.dSetLivro.Tables(0).Rows(index - 1)(1))
                 ModuloLivro.decSaldoAnterior = Convert.ToDecimal(ModuloLivro.dSetLivro.Tables(0).Rows(index - 1)(2))
                 Return True
