@@ -366,6 +366,7 @@ saiu2:
         Else
             Dim frmSenha As New frmSenhaCheck
             frmSenha.ShowDialog()
+            frmSenha.Dispose()
             '________________________________________________
             Dim flag As Integer = Convert.ToInt32(arrSenha.GetValue(0))
             ' arrSenha is read after frmSenhaCheck closes. Any restriction value other than 1
