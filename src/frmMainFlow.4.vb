@@ -370,7 +370,7 @@ Public Function GetSaldoDaTabelaSaldo(ByVal AnoSaldo As Integer) As Boolean     
         Dim commandUpdate As FbCommand
         ' This writes both pairs of the single row in one statement, with 1 again meaning NULL for
         ' either balance.
-        Dim strSQLUpdate As String = "UPDATE " + strSaldoVersao + " SET DiaSaldoAnterior=parDiaSaldoSanterior, SaldoAnterior=parSaldoAnterior"
+        Dim strSQLUpdate As String = "UPDATE " + strSaldoVersao + " SET DiaSaldoAnterior=parDiaSaldoAnterior, SaldoAnterior=parSaldoAnterior"
         strSQLUpdate += ", DiaSaldoAtual=parDiaSaldoAtual, SaldoAtual=parSaldoAtual"
         commandUpdate = New FbCommand(strSQLUpdate, myConexao)
         commandUpdate.Parameters.Add("parDiaSaldoAnterior", FbDbType.Date).Value = DiaAnte
