@@ -505,7 +505,9 @@ Partial Public Class frmMainFlow
             myConexao.Open()
             Dim intflagDeletar As Integer = comExcluirESdoLivro.ExecuteNonQuery
         Catch exc As Exception
-
+            MsgBox("ERRO - entradas e saídas NÃO foram excluídas." & vbNewLine & _
+                "Tente novamente após reiniciar o aplicativo. O sistema retornou: " & vbNewLine & exc.Message, MsgBoxStyle.Information, "ERRO no banco de dados...")
+            Exit Sub
         Finally
             myConexao.Close()
         End Try
