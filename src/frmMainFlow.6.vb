@@ -195,9 +195,9 @@ Partial Public Class frmMainFlow
     Private Sub ZerarLinhaUltima()
         'Já tem o saldo do dia selecionado e a propria data...
         Dim sqlCmdUpdateLivro As String = "UPDATE livro SET " & _
-                "historico=parHistorico, entrada=parEntrada, " & _
-                "saida=parSaida,saldo=parSaldo " & _
-                "WHERE IdLivro=parIdLivro"
+                "historico=@parHistorico, entrada=@parEntrada, " & _
+                "saida=@parSaida,saldo=@parSaldo " & _
+                "WHERE IdLivro=@parIdLivro"
 
         'OK !!! Agora vai atualizar no banco de dados o livro com o novo saldo e o historico...
         Dim cmd As FbCommand = New FbCommand(sqlCmdUpdateLivro, ModuloLivro.myConexao)
@@ -231,14 +231,16 @@ Partial Public Class frmMainFlow
         End Try
         'vai agora apagar TODAS as entradas e saídas do idlivro atual.
         Dim sqlCmd As String
-        sqlCmd = "DELETE *  FROM entradasaida " & _
-                    "WHERE IdLivro=parIdLivro"
+        sqlCmd = "DELETE FROM entradasaida " & _
+                    "WHERE IdLivro=@parIdLivro"
         cmd = New FbCommand(sqlCmd, ModuloLivro.myConexao)
         cmd.Parameters.Add("parIdLivro", FbDbType.Integer).Value = ModuloLivro.intIdLivro
         Try
             ModuloLivro.myConexao.Open()
             Dim nCount As Int32 = cmd.ExecuteNonQuery
         Catch ex As Exception
+            MsgBox("ERRO no banco de dados - entradas e saídas NÃO foram apagadas." & vbCrLf & _
+                   ex.Message, MsgBoxStyle.Information, "ERRO no banco de dados...")
 
         Finally
             ModuloLivro.myConexao.Close()
@@ -302,6 +304,7 @@ Partial Public Class frmMainFlow
         ' UpdateSaldo_com_dSetSaldo runs only after the recalculation succeeds.
         Dim boolOK As Boolean = UpdateOrCreateSaldoAnterior(ModuloLivro.dteDiaAnterior, ModuloLivro.decSaldoAnterior)
         If Not boolOK Then
+            Cursor = Cursors.Default
             Exit Sub
         End If
 
