@@ -254,7 +254,7 @@ Partial Public Class frmMainFlow
 
         Try
             ' The year comes from chars 5-8 of strSaldoVersao. Any failure while reading the
-            ' previous balance is swallowed, so decSaldoAnterior stays at the 0 set above.
+            ' previous balance stops the recalculation, so no balance is stored from a wrong opening.
             Dim saldoAnterior As Integer = Convert.ToInt32(strSaldoVersao.Substring(5, 4))
             GetSaldoDaTabelaSaldoAnterior(saldoAnterior)
 
@@ -263,7 +263,9 @@ Partial Public Class frmMainFlow
                     decSaldoAnterior = Convert.ToDecimal(dSetSaldoAnterior.Tables(0).Rows(0).Item(2))
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox("Não foi possível obter o saldo anterior." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ERRO ao acessar banco de dados")
+            Return False
         End Try
 
         PreencherDSetES()
