@@ -127,7 +127,8 @@ Partial Public Class frmMainMulti
             numLinhas = comm1.ExecuteNonQuery
 
         Catch exc As Exception
-            ' A failed insert returns False without a message, and the book file is not created.
+            ' A failed insert shows the error and returns False, and the book file is not created.
+            MsgBox("ERRO ao incluir a empresa." & vbCrLf & exc.Message, MsgBoxStyle.Critical, "ERRO de acesso...")
             Return False
 
         Finally
@@ -155,9 +156,10 @@ Partial Public Class frmMainMulti
 
         Catch exc As Exception
 
-            ' -1 marks that the new id could not be read. IncluirAnoFiscalInicial still runs
-            ' afterwards.
+            ' -1 marks that the new id could not be read. IncluirAnoFiscalInicial is not run.
             intIdEmpresa = -1
+            MsgBox("ERRO ao ler o código da nova empresa." & vbCrLf & exc.Message, MsgBoxStyle.Critical, "ERRO de acesso...")
+            Return False
 
         Finally
 
@@ -495,6 +497,7 @@ Partial Public Class frmMainMulti
         Catch excpt As Exception
 
             MsgBox(excpt.Message)
+            Exit Sub
         Finally
 
             myConexao.Close()
@@ -692,9 +695,9 @@ Partial Public Class frmMainMulti
                 Dim strDia As String = Format((intFor + 1), "0#")
                 Dim strMes As String = Format((die + 1), "0#")
 
-                ' Convert.ToDateTime parses with the current culture, so this day/month/year
-                ' string depends on a day-first date format.
-                diaDoAno = Convert.ToDateTime(strDia & "/" & strMes & "/" & anoAtual)
+                ' The day/month/year string is parsed with an explicit format, independent of
+                ' the current culture.
+                diaDoAno = DateTime.ParseExact(strDia & "/" & strMes & "/" & anoAtual, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
                 Dim rowS As DataRow = dSetSaldo.Tables(0).NewRow
 
@@ -725,10 +728,10 @@ Partial Public Class frmMainMulti
         Dim strFirstDate As String = String.Empty
 
         ' The opening balance is dated 31 December of the previous year with a value of zero.
-        ' Date.Parse depends on a day-first culture here too.
+        ' It is parsed with the same explicit format as the days above.
         strFirstDate = "31/12/" & Now.Year - 1
 
-        dteDiaAnterior = Date.Parse(strFirstDate)
+        dteDiaAnterior = DateTime.ParseExact(strFirstDate, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
         InsertDiaSaldo_SaldoAnterior(strPathLivro)
 

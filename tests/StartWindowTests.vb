@@ -46,6 +46,21 @@ Public Class StartWindowTests
         Assert.Equal(1, CInt(Consultar("SELECT COUNT(*) FROM SALDOANTERIOR" & ano)))
         Assert.Equal(0, CInt(Consultar("SELECT COUNT(*) FROM ENTRADASAIDA" & ano)))
         f.Close()
+
+        ' The same on a machine whose culture reads dates month first.
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Ui.NovaInstalacao()
+            f = Abrir()
+            Assert.Contains("Nova Empresa incluída com êxito.", Incluir(f, "Padaria"))
+            ConfigurarConexaoLivro_Embedded(intIdEmpresa)
+            Assert.Equal(If(ano Mod 4 = 0, 366, 365), CInt(Consultar("SELECT COUNT(*) FROM SALDO" & ano)))
+            Assert.Equal(New Date(ano - 1, 12, 31), Consultar("SELECT DIASALDOANTERIOR FROM SALDOANTERIOR" & ano))
+            f.Close()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
     End Sub
 
     <Fact>
