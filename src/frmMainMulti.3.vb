@@ -174,7 +174,7 @@ Partial Public Class frmMainMulti
         decSaldoAnterior = Nothing
 
         'crio data do último dia do ano anterior
-        Dim ano_Final As Integer = Now.Year
+        Dim ano_Final As Integer = ano
         ' The year is padded with "####", so 2020 - 1 becomes "2019" and the string reads
         ' "31/12/2019".
         dteDiaAnterior = Date.Parse("31/12/" & Format((ano_Final - 1), "####"))
@@ -232,6 +232,9 @@ Partial Public Class frmMainMulti
             objAdaptador.Fill(dSetSaldo, "saldo")
 
         Catch ex As Exception
+            MsgBox("Erro ao acessar o banco de dados." & vbCrLf & "O sistema retornou: " _
+                   & ex.Message, MsgBoxStyle.Information, "Erro ao incluir ano...")
+            Return
         Finally
             ' The connection is closed here whether or not Fill succeeded.
             myConexao.Close()
@@ -290,7 +293,7 @@ Partial Public Class frmMainMulti
         Dim strSQL As String = "INSERT INTO "
         strSQL &= strSaldoVersao
         strSQL = strSQL & " (DiaSaldoAtual, SaldoAtual, Historico)" & _
-                            " VALUES (parDiaSaldoAtual, parSaldoAtual,parHistorico)"
+                            " VALUES (@parDiaSaldoAtual, @parSaldoAtual, @parHistorico)"
         objAdaptador.InsertCommand = New FbCommand(strSQL, myConexao)
 
         ' Each parameter takes its value from the matching column of each row through
