@@ -69,15 +69,18 @@ Partial Public Class frmMainMulti
 
         'excluir o main.laccdb (DadosFB)
         '******************************
-        System.IO.File.Delete(Application.StartupPath & "\DadosFB\main.laccdb")
+        If System.IO.Directory.Exists(Application.StartupPath & "\DadosFB") Then
+            System.IO.File.Delete(Application.StartupPath & "\DadosFB\main.laccdb")
 
-        'renomear pasta DadosFB para DadosFB_old
-        'caso queira posteriormente recuperar os arquivos dessa pasta
-        '***********************************************************
-        My.Computer.FileSystem.MoveDirectory(Application.StartupPath & "\DadosFB", Application.StartupPath & "\DadosFB_old", True)
+            'renomear pasta DadosFB para DadosFB_old
+            'caso queira posteriormente recuperar os arquivos dessa pasta
+            '***********************************************************
+            My.Computer.FileSystem.MoveDirectory(Application.StartupPath & "\DadosFB", Application.StartupPath & "\DadosFB_old", True)
+        End If
 
 
         strPastaBaseDados = Application.StartupPath & "\DadosFB"
+        My.Computer.FileSystem.CreateDirectory(strPastaBaseDados)
 
         Try
             ''ler se a pasta possui os arquivos necessários para restauração
@@ -199,6 +202,10 @@ Partial Public Class frmMainMulti
 
         Try
             '''copiar os arquivos de base dados para a pasta Dados
+            If Not (System.IO.File.Exists(System.IO.Path.Combine(strPastaBackupSelecionada, "main.accdb")) Or System.IO.File.Exists(System.IO.Path.Combine(strPastaBackupSelecionada, "livroModelo.accdb"))) Then
+                MsgBox("Restauração incompleta!" & vbNewLine & "Tente outra pasta de backup.", MsgBoxStyle.Information, "Banco de dados imcompleto...")
+                Return
+            End If
             For Each fileName As String In My.Computer.FileSystem.GetFiles(strPastaBackupSelecionada)
                 Dim isBase As Boolean
                 Dim strFileBasename, strCopyToFile As String
@@ -536,7 +543,7 @@ Partial Public Class frmMainMulti
                     Try
                         My.Computer.FileSystem.DeleteFile(strpathNomeExcluir)
                     Catch ex As Exception
-                        rtReadme.AppendText(strNomeExcluir)
+                        rtReadme.AppendText(strNomeExcluir & vbNewLine)
                     End Try
 
                 Else
