@@ -156,9 +156,10 @@ preencherSenha:
         Dim appPath As String = Application.StartupPath
         Dim strPath As String = appPath & "\autor.dll"
         Dim Fn As New IO.FileInfo(strPath)
-        Dim foStream As New IO.FileStream(strPath, IO.FileMode.Create, IO.FileAccess.Write)
-        Dim foWriter As New IO.StreamWriter(foStream)
+        Dim foWriter As IO.StreamWriter = Nothing
         Try
+            Dim foStream As New IO.FileStream(strPath, IO.FileMode.Create, IO.FileAccess.Write)
+            foWriter = New IO.StreamWriter(foStream)
             foWriter.WriteLine(senha)
             MsgBox("Senha gravada com sucesso!!" & vbCrLf & "Reinicie o programa. Use a nova senha para acesso.", MsgBoxStyle.Information, "Senha salva...")
             Return True
@@ -166,7 +167,7 @@ preencherSenha:
             MsgBox("ERRO ao gravar a senha." & vbCrLf & "O sistema retornou: " & ex.Message, MsgBoxStyle.Critical, "ERROR...")
             Return False
         Finally
-            foWriter.Close()
+            If foWriter IsNot Nothing Then foWriter.Close()
         End Try
     End Function
 
