@@ -475,7 +475,7 @@ Partial Class frmMainFlow
         '
         'HelpProvider1
         '
-        Me.HelpProvider1.HelpNamespace = "C:\_VStudio2008\NewLivroCaixa\NewLivroCaixa\bin\Debug\livrocaixa3.chm"
+        Me.HelpProvider1.HelpNamespace = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "livrocaixa3.chm")
         '
         'btnZerarLinha
         '
