@@ -396,7 +396,10 @@ Partial Public Class frmMainFlow
         ' is the month redrawn and the same IdLivro reselected.
         ExcluirES_from_EntradaSaida(intIdLivro)
 
-        RecalcularTodosSaldos()
+        If Not RecalcularTodosSaldos() Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         Me.Cursor = Cursors.WaitCursor
         UpdateSaldo_com_dSetSaldo()
