@@ -615,8 +615,8 @@ Partial Public Class frmMainFlow
                 'retorno até este momento. Vamos p/ próxima Saldo para procurar o youngest armazenado
             End If
 
-            ' The first pass reads Saldo<yyyy>, and every later pass reads Saldo<yyyy-1>.
-            strTabela = "Saldo" + Convert.ToString(yyyy - 1)
+            ' The first pass reads Saldo<yyyy>, and each later pass the year before the last one read.
+            strTabela = "Saldo" + Convert.ToString(yyyy - (lenSaldo - indexSaldo))
             indexSaldo -= 1
         End While
 
@@ -786,6 +786,9 @@ Partial Public Class frmMainFlow
 
         End If
 
+        saldoFound = saldo
+        diaFound = dia2
+        Return True
     End Function
 
 
