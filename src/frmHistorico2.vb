@@ -313,11 +313,11 @@ End Sub
             Exit Sub
         End If
 
-        Dim wndwMnstrRsp As MsgBoxResult = _
+        Dim resposta As MsgBoxResult = _
                MsgBox("ATENÇÃO: tenha certeza de que este histórico NUNCA foi usado em lançamentos de Entradas/Saídas." & vbCrLf & _
                       "Caso contrário(como o Identificador do histórico, no banco de dados, será excluído também) Pesquisas ou Relatórios baseados em históricos omitirão estes lançamentos.",
                       MsgBoxStyle.OkCancel Or MsgBoxStyle.Information, "Excluir histórico...")
-        If wndwMnstrRsp = MsgBoxResult.Cancel Then
+        If resposta = MsgBoxResult.Cancel Then
             Exit Sub
         End If
 
@@ -513,11 +513,11 @@ End Sub
     End Sub
 
     Public Function SalvarHistoricoSelecionado(ByVal IdHistoricoX As Integer) As Boolean
-        Dim wndwMnstrRsp As MsgBoxResult = _
+        Dim resposta As MsgBoxResult = _
                MsgBox("O histórico selecionado será Modificado." & vbCrLf & _
                       "Continua??", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Modificar histórico...")
         ' Answering No returns False, and the caller exits without saving or refreshing.
-        If wndwMnstrRsp = MsgBoxResult.No Then Return False
+        If resposta = MsgBoxResult.No Then Return False
 
         'Modificar o histórico no banco de dados..
         Dim esStr As String

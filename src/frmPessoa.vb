@@ -78,10 +78,10 @@ Public Class frmPessoa
         End If
 
         If ModuloLivro.intIdPessoa > 0 Then
-            Dim wndwMnstrRsp As MsgBoxResult = _
+            Dim resposta As MsgBoxResult = _
                 MsgBox("O cliente selecionado será Modificado." & vbCrLf & _
                        "Continua??", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Modificar cliente...")
-            If wndwMnstrRsp = MsgBoxResult.No Then Exit Sub
+            If resposta = MsgBoxResult.No Then Exit Sub
             If Not GravarPessoa("UPDATE Pessoa SET NomePessoa=@NomePessoa, EndPessoa=@EndPessoa, CpfCnpj=@CpfCnpj WHERE IdPessoa=@IdPessoa") Then Exit Sub
         Else
             ' VerificarSeExisteCpf tells the user the name the CPF/CNPJ is already registered under.
@@ -153,10 +153,10 @@ Public Class frmPessoa
             Exit Sub
         End If
 
-        Dim wndwMnstrRsp As MsgBoxResult = _
+        Dim resposta As MsgBoxResult = _
             MsgBox("O cliente selecionado será Excluído." & vbCrLf & _
                    "Continua??", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Excluir cliente...")
-        If wndwMnstrRsp = MsgBoxResult.No Then Exit Sub
+        If resposta = MsgBoxResult.No Then Exit Sub
 
         ModuloLivro.myConexao.ConnectionString = ModuloLivro.strConexaoLivro
         Dim cmdDelete As New FbCommand("DELETE FROM Pessoa WHERE IdPessoa=@IdPessoa", ModuloLivro.myConexao)
