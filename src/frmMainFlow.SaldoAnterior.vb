@@ -420,7 +420,7 @@ Public Function GetSaldoDaTabelaSaldo(ByVal AnoSaldo As Integer) As Boolean     
         Dim diaInic As Date
         Dim mesIni As Integer
         Dim anoIni As Integer
-        arryMovInicFim = GetDiaMovimentoInicialFinal()   'RETORNADOS NESTA ORDEM: diaInicio, diaInicioStr, diaFinal, diaFinalStr, iMmesInicio, iMesFinal, iAnoInicio, iAnoFinal
+        arryMovInicFim = GetDiaMovimentoInicialFinal()   'RETORNADOS NESTA ORDEM: diaInicial, mesInicial, anoInicial, diaFinal, mesFinal, anoFinal
         mesIni = Convert.ToInt32(arryMovInicFim.GetValue(4))
         anoIni = Convert.ToInt32(arryMovInicFim.GetValue(5))
         ' Falls back to the month and year of the first ledger row, so dSetLivro must hold at
