@@ -418,20 +418,20 @@ Public Function GetSaldoDaTabelaSaldo(ByVal AnoSaldo As Integer) As Boolean     
     Private Sub MostrarMesComUltimoMovimento()
         Dim arryMovInicFim As Array
         Dim diaInic As Date
-        Dim mesIni As Integer
-        Dim anoIni As Integer
+        Dim mesUltimo As Integer
+        Dim anoUltimo As Integer
         arryMovInicFim = GetDiaMovimentoInicialFinal()   'RETORNADOS NESTA ORDEM: diaInicial, mesInicial, anoInicial, diaFinal, mesFinal, anoFinal
-        mesIni = Convert.ToInt32(arryMovInicFim.GetValue(4))
-        anoIni = Convert.ToInt32(arryMovInicFim.GetValue(5))
+        mesUltimo = Convert.ToInt32(arryMovInicFim.GetValue(4))
+        anoUltimo = Convert.ToInt32(arryMovInicFim.GetValue(5))
         ' Falls back to the month and year of the first ledger row, so dSetLivro must hold at
         ' least one row here.
-        If mesIni = 0 Or anoIni = 0 Then
+        If mesUltimo = 0 Or anoUltimo = 0 Then
             diaInic = Convert.ToDateTime(dSetLivro.Tables(0).Rows(0).Item(1))
-            mesIni = Convert.ToInt32(diaInic.Month)
-            anoIni = Convert.ToInt32(diaInic.Year)
+            mesUltimo = Convert.ToInt32(diaInic.Month)
+            anoUltimo = Convert.ToInt32(diaInic.Year)
         End If
-        mesSelecionado = mesIni
-        anoSelecionado = anoIni
+        mesSelecionado = mesUltimo
+        anoSelecionado = anoUltimo
         MostrarMesGridLivro(mesSelecionado, anoSelecionado)
     End Sub
     Private Sub InsertUnicaLinha_tableSaldo(ByVal saldoVersao As String, ByVal diaSAnterior As Date, ByVal sAnterior As Decimal, ByVal diaSAtual As Date, ByVal sAtual As Decimal)
