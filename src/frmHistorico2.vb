@@ -415,11 +415,14 @@ End Sub
             '#####################################################
             'se o campo código estiver vazio então verificar se é um novo histórico
 
-            If Trim(Me.txtCodHistorico.Text) = String.Empty And ModuloLivro.intIdHistorico <= 0 Then
+            ' On a new record a blank or "0" code is left blank here, and generated from the new id
+            ' once the record is inserted.
+            If (Trim(Me.txtCodHistorico.Text) = String.Empty Or Trim(Me.txtCodHistorico.Text) = "0") And ModuloLivro.intIdHistorico <= 0 Then
+                Me.txtCodHistorico.Text = String.Empty
             ElseIf (Trim(Me.txtCodHistorico.Text) = String.Empty Or Trim(Me.txtCodHistorico.Text) = "0") Then
-                ' Reached when the code is "0", or when it is blank on an existing record. A code
-                ' is then generated from ModuloLivro.intIdHistorico before saving, so the record
-                ' never keeps a blank code.
+                ' Reached when the code is "0" or blank on an existing record. A code is then
+                ' generated from ModuloLivro.intIdHistorico before saving, so the record never
+                ' keeps a blank code.
                 Dim strIdHistorico As String = Convert.ToString(ModuloLivro.intIdHistorico)
 
                 Dim codHistoricoX As String

@@ -67,8 +67,7 @@ incluirAno:
             ' culture and throws under a month-first one.
             Dim diaultimo = "31/12/" & Convert.ToString(anoSelecionado)
             Dim dataAnoNovo As Date = Date.Parse(diaultimo)
-            ' The 31/12 balance row of the new year is written with 1.00, not zero.
-            Dim saldoInicial As Decimal = 1.00
+            Dim saldoInicial As Decimal
             InsertSaldo_tableSaldo(dataAnoNovo, saldoInicial)
 
             'atualizar o grid e os comboboxes de mes e ano

@@ -100,7 +100,7 @@ Partial Public Class frmMain
                 Exit For
             End If
         Next
-        Call UpdateSaldoAtual(diaSelGridLivro, dblSaldoAtual)
+        Call UpdateSaldoAtual(diaLastSaldo, dblSaldoAtual)
     End Sub
     ''' <summary>
     ''' Used when the selected day comes after the last day with a balance. The last balance is read
@@ -119,7 +119,7 @@ Partial Public Class frmMain
             dia = CDate(dSetLivro.Tables(0).Rows(idxL).Item(1))
             If dia = diaLastSaldo Then
                 icLastSaldo = idxL
-                decSaldoAnterior = CDec(dSetLivro.Tables(0).Rows(idxL).Item(5))
+                decSaldoAnterior = If(IsDBNull(dSetLivro.Tables(0).Rows(idxL).Item(5)), 0, CDec(dSetLivro.Tables(0).Rows(idxL).Item(5)))
                 Exit For
             End If
         Next
@@ -209,7 +209,7 @@ Partial Public Class frmMain
                 ' A row counts as movement when income or expense is non-zero. The last such row
                 ' before the last-balance day wins.
                 If dblEntradaDia <> 0 Or dblSaidaDia <> 0 Then
-                    dblSaldoLast = CDec(dSetLivro.Tables(0).Rows(idxL).Item(5))
+                    dblSaldoLast = If(IsDBNull(dSetLivro.Tables(0).Rows(idxL).Item(5)), 0, CDec(dSetLivro.Tables(0).Rows(idxL).Item(5)))
                     icLastSaldo = idxL
                     diaGridCurrent = CDate(dSetLivro.Tables(0).Rows(idxL).Item(1))
                     dblSaldoCurrent = dblSaldoLast
@@ -226,9 +226,9 @@ Partial Public Class frmMain
             For idxL3 = 0 To radL2 - 1
                 diaGrid = CDate(dSetLivro.Tables(0).Rows(idxL3).Item(1))
                 If diaGrid = diaLastSaldo Then
-                    ' Takes the balance of the row just before the last-balance row, so this
-                    ' branch requires that row not to be the first row of the book.
-                    decSaldoAnterior = CDec(dSetLivro.Tables(0).Rows(idxL3 - 1).Item(5))
+                    ' Takes the balance of the row just before the last-balance row. On the first
+                    ' row of the book the previous balance that the caller read is kept.
+                    If idxL3 > 0 Then decSaldoAnterior = If(IsDBNull(dSetLivro.Tables(0).Rows(idxL3 - 1).Item(5)), 0, CDec(dSetLivro.Tables(0).Rows(idxL3 - 1).Item(5)))
                     If dblEntrada = 0 Then
                         dSetLivro.Tables(0).Rows(idxL3).Item(3) = DBNull.Value
                     Else

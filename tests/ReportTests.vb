@@ -3,8 +3,9 @@
 Public Class ReportTests
 
     ''' <summary>Adds a description with the button beside the entry (or expense) combo; returns the messages.</summary>
-    Private Function IncluirHistorico(livro As frmMainFlow, nome As String, entrada As Boolean) As List(Of String)
+    Private Function IncluirHistorico(livro As frmMainFlow, nome As String, entrada As Boolean, Optional codigo As String = "") As List(Of String)
         Ui.AoAbrir(Of frmHistorico2)(Sub(h)
+                                         h.txtCodHistorico.Text = codigo
                                          h.txtNomeHistorico.Text = nome
                                          h.btnSalvarHistorico.PerformClick()
                                          ' A refused description leaves the window open: the user closes it.
@@ -178,7 +179,10 @@ Public Class ReportTests
         h.dGridHistorico.CurrentCell = h.dGridHistorico.Rows(1).Cells(2)
         Assert.Contains("EXCLUÍDO histórico selecionado!", Ui.Responder(Sub() h.btnExcluirHistorico.PerformClick()))
         h.Close()
-        Assert.Contains("Histórico gravado com sucesso!", IncluirHistorico(livro, "Venda", True))
+        ' Typed as code 0, it gets a code generated from its id, as a blank code does.
+        Assert.Contains("Histórico gravado com sucesso!", IncluirHistorico(livro, "Venda", True, "0"))
+        Dim sql As String = " FROM HISTORICO WHERE NOMEHISTORICO = 'Venda'"
+        Assert.Equal(CStr(Consultar("SELECT IDHISTORICO" & sql, strConexaoMain)), Trim(CStr(Consultar("SELECT CODHISTORICO" & sql, strConexaoMain))))
         livro.Close()
     End Sub
 
